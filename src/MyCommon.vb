@@ -1,0 +1,133 @@
+Option Explicit On
+
+Imports System.Math
+
+Module MyCommon
+   Public Const Version As String = "  Vsn 1.8"
+   Public Const INIversion As Short = 1    'Routine INIfilecreate 
+
+   'from iniGame    'Lives & Name are public in Common
+
+   Public SubID As Short
+   Public SubRow As Short
+   Public SubCol As Short
+   Public SubWidth As Short
+   Public RowGrill As Short
+   Public ColGrill As Short
+   Public RowCave As Short
+   Public ColCave As Short
+   Public RowSubInit As Short
+   Public ColSubInit As Short
+   Public TickAir As Short
+   Public AirLevel As Short
+
+   Public SubInCave As Boolean
+   'Collision detection around sub
+   Public SubColTorpL As Short
+   Public SubColTorpR As Short
+   Public GotTorpH As Short
+   Public GotTorpV As Short
+
+   'only sound names needed in many places
+   Public Const K_SoundExplode As String = "explode"
+   Public Const K_Soundshoot As String = "shoot"
+   Public Const K_SoundBombsdrop As String = "Bombsdrop"
+   Public Const K_SoundAirLow As String = "airlow"
+   Public Const K_SoundFog As String = "fog"
+   Public Const K_SoundTrumpet As String = "trumpet"
+   Public Const K_SoundBubble As String = "bubble"
+   Public Const K_SoundLives As String = "life"
+   Public Const K_SoundNoTorp As String = "notorp"
+
+   Public SubRestore As Boolean = False
+   Public TickTorp As Short = 0
+   Public TickYacht As Short = 0
+   Public TickSub As Short = 0
+   Public TickShip As Short = 0
+   Public TickBomb As Short = 0
+
+   Public OnceOnly As Boolean = True
+
+   Public Sub Com_SoundAlways(ByVal Wav As String)
+      'This sound cannot be switched off
+
+      Dim StreamRes As System.IO.Stream
+
+      Select Case Wav
+         Case K_SoundExplode
+            StreamRes = My.Resources.EXPLODE
+            My.Computer.Audio.Play(StreamRes, AudioPlayMode.Background)
+      End Select
+
+   End Sub
+
+   Public Sub Com_Sound(ByVal Wav As String)
+      'sounds according to parameter
+
+      Dim StreamRes As System.IO.Stream
+      ' Every sound but the explosion is skipped while sound is switched off; only Com_SoundAlways
+      ' plays regardless.
+      If Not Common.SoundFlag Then Exit Sub
+
+      ' My.Computer.Audio plays one sound at a time, so each Play cuts off whatever is still
+      ' playing. A name with no Case plays nothing.
+      Select Case Wav
+         Case K_SoundExplode
+            StreamRes = My.Resources.implosion
+            My.Computer.Audio.Play(StreamRes, AudioPlayMode.Background)
+         Case K_SoundBombsdrop
+            StreamRes = My.Resources.Plunge
+            My.Computer.Audio.Play(StreamRes, AudioPlayMode.Background)
+         Case K_Soundshoot
+            StreamRes = My.Resources.firesoft
+            My.Computer.Audio.Play(StreamRes, AudioPlayMode.Background)
+         Case K_SoundLives
+            StreamRes = My.Resources.TestSnd
+            My.Computer.Audio.Play(StreamRes, AudioPlayMode.Background)
+         Case K_SoundNoTorp
+            StreamRes = My.Resources.splat8
+            My.Computer.Audio.Play(StreamRes, AudioPlayMode.Background)
+         Case K_SoundAirLow
+            StreamRes = My.Resources.awooga
+            My.Computer.Audio.Play(StreamRes, AudioPlayMode.Background)
+         Case K_SoundFog
+            StreamRes = My.Resources.Fog
+            My.Computer.Audio.Play(StreamRes, AudioPlayMode.Background)
+         Case K_SoundTrumpet
+            StreamRes = My.Resources.Fanfare
+            My.Computer.Audio.Play(StreamRes, AudioPlayMode.Background)
+         ' Bubbles loop until the next Play or a Stop, so any later effect ends them.
+         Case K_SoundBubble
+            StreamRes = My.Resources.Bubbles
+            My.Computer.Audio.Play(StreamRes, AudioPlayMode.BackgroundLoop)
+      End Select
+   End Sub
+
+
+   Public Sub UserClassInfoPut()
+
+      ' With no user there is nothing to save, so the settings file is left untouched.
+      If Common.User.UserNone Then Exit Sub
+      'Score
+      C_INIputgetSK("put", Common.UserName & " Game", "Score", Common.Userscore, CStr(0))
+
+   End Sub
+   ''' <summary>
+   ''' Section "&lt;UserName&gt; Game" and key "Score" must match UserClassInfoPut exactly or a
+   ''' saved score is never read back. "0" is the default.
+   ''' </summary>
+   Public Sub UserClassInfoGet()
+      'Username = Class name
+      'Score
+      C_INIputgetSK("get", Common.UserName & " Game", "Score", Common.Userscore, CStr(0))
+
+   End Sub
+
+   Public Sub UserClassRemove()
+
+      CommonDo.Do_GameRemove()
+
+   End Sub
+
+
+End Module 'MyCommon

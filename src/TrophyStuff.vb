@@ -1,0 +1,55 @@
+Option Explicit On
+
+Module TrophyStuff
+    Dim TrophyList(999) As String
+    Dim TrophyListGot As Boolean = False
+    Dim ItemNo As Short
+    Dim ThisUserName As String
+    Public NoOfGames
+
+    Public Sub Trophy_GetList()
+        StackSub("Trophy_GetList")
+        If TrophyListGot Then Exit Sub
+        User.UserListGet()
+        NoOfGames = 0
+        TrophyList(NoOfGames) = "00000000,Nobody,000,18 Mar 10"      'Dummy at the end
+        For A16 As Short = 0 To NumberOfUsers - 1
+            ThisUserName = NameList(A16)
+            Dim No As Short
+            No = C_INIgetSK(ThisUserName, "Last", "0")
+            For A17 As Short = 1 To No
+                NoOfGames += 1
+                TrophyList(NoOfGames) = C_INIgetSK(ThisUserName, A17, "¬")
+            Next A17
+        Next A16
+        Array.Sort(TrophyList)
+        Array.Reverse(TrophyList)
+        TrophyListGot = True
+    End Sub
+    Public Function Trophy_GetRank() As String
+        If Userscore = 0 Then Return ""
+        Trophy_GetList()
+        For A14 As Short = 0 To NoOfGames
+            Trophy_Split(A14)                       'Get the items in the list into variables
+            If Userscore >= TrophyScore AndAlso A14 = 0 Then Return "You are ranked number" & Str(A14 + 1)
+        Next A14
+        Return ""
+    End Function
+    Public Sub Trophy_Split(ByVal N As Short)
+        Dim A15 As String()
+        A15 = Split(TrophyList(N), ",")
+        TrophyScore = CType(Val(A15(0)), Long)
+        TrophyPlayer = A15(1)
+        TrophyLevel = CType(Val(A15(2)), Long)
+        TrophyDate = A15(3)
+    End Sub
+    Public Sub GameScorePut()                       'Put the game result into the ini file for this player
+        Dim Last As Short
+        Last = CType(C_INIgetSK(UserName, "Last", "0") + 1, Short)
+        C_INIputSK(UserName, Last, Format(Userscore, "00000000") & "," & UserName & "," & _
+                     CStr(Level) & "," & Format(Now, "dd MMM yy"))
+        C_INIputSK(UserName, "Last", CStr(Last))
+        TrophyListGot = False
+    End Sub
+
+End Module
