@@ -164,7 +164,7 @@ Partial Class Frm_SubMarine
         Me.Lab_Menu_PlayerName.ForeColor = System.Drawing.Color.Black
         Me.Lab_Menu_PlayerName.Location = New System.Drawing.Point(35, 17)
         Me.Lab_Menu_PlayerName.Name = "Lab_Menu_PlayerName"
-        Me.Lab_Menu_PlayerName.Size = New System.Drawing.Size(329, 44)
+        Me.Lab_Menu_PlayerName.Size = New System.Drawing.Size(329, 50)
         Me.Lab_Menu_PlayerName.TabIndex = 98
         Me.Lab_Menu_PlayerName.Text = "Usernameasdf"
         Me.Lab_Menu_PlayerName.TextAlign = System.Drawing.ContentAlignment.MiddleCenter

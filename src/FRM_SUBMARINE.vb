@@ -5,6 +5,8 @@ Imports Submarine.MyCommon
 
 Public Class Frm_SubMarine
 
+    Private Graphics As System.Drawing.Graphics
+
     Private Sub Sub_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         StackMain("Sub_Load")
         MsgBoxTitle = "Submarine"
@@ -16,7 +18,7 @@ Public Class Frm_SubMarine
         DebugInit(Me)
 
         User.Initialise(Me) ' don't like using the module name
-        LastUserGet()
+        User.LastUserGet()
         Menu_On(True)
         Lab_Ranking.Visible = False
         PanGame = Pan_Game

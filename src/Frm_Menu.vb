@@ -10,7 +10,8 @@ Public Module Frm_Menu
         StackMain("Menu_On")
         Frm_SubMarine.Pan_Menu.Visible = ShowMenu
         If ShowMenu Then
-            If SoundOn Then
+            Menu_SelectPlayerName()
+            If SoundFlag Then
                 ' Both sound buttons sit at the same spot, so the one brought to front is the one
                 ' the player sees.
                 Frm_SubMarine.But_SoundOn2Off.BringToFront()
@@ -28,7 +29,6 @@ Public Module Frm_Menu
                 Frm_SubMarine.But_NewGame.Text = "&Start Game"
                 Frm_SubMarine.But_OldGame.Visible = False
             End If
-            Menu_SelectPlayerName()
             InitMenuBoxes()
         End If
     End Sub
@@ -52,6 +52,7 @@ Public Module Frm_Menu
         ' Only the button for the opposite action stays visible.
         Frm_SubMarine.But_SoundOn2Off.Visible = SoundOn
         Frm_SubMarine.But_SoundOff2On.Visible = Not SoundOn
+        User.SoundOnOff_Flip(SoundOn)
     End Sub
     Public Sub Menu_Rules()
         StackMain("Menu_Rules")

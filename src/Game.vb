@@ -390,6 +390,25 @@ Public Sub GameLoad()
         SubRestore = (RowSubInit > 0)
 
     End Sub
+Public Sub MakeLoads()
+
+        DebugStuff.StackSub("MakeLoads")
+
+        ' GameShowStatus adds a life for level 1 and the first launch takes one.
+        Userscore = 0 : PrevLevel = 0 : Lives = 3
+        SubRestore = False                                  ' sub starts in the cave
+        Call GameRun()
+
+    End Sub
+Public Sub GameResume()
+
+        DebugStuff.StackSub("GameResume")
+
+        Call GameLoad()
+        PrevLevel = Level                                   ' keep the saved lives
+        Call GameRun()
+
+    End Sub
 Public Sub GameRun()
 
         DebugStuff.StackSub("GameRun")

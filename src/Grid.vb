@@ -171,6 +171,14 @@ Public Class Grid
         Return Me.matrix(Row, Col) Is Nothing
     End Function
 
+    ''' <summary>
+    ''' The Block in that cell, or Nothing for an empty cell and for a margin cell.
+    ''' </summary>
+    Public Function Sprite_At(ByVal Row As Short, ByVal Col As Short) As Block
+        If Do_WithinMargin(Row, Col) Then Return Nothing
+        Return Me.matrix(Row, Col)
+    End Function
+
     Public Function BlockExists(ByVal Row As Short, ByVal Col As Short) As Boolean
         If Do_WithinMargin(Row, Col) Then Return False
         Return Not Me.matrix(Row, Col) Is Nothing
@@ -200,7 +208,7 @@ Public Class Grid
     ''' <summary>
     ''' There is no margin check here, and an index outside the matrix throws.
     ''' </summary>
-    Default Public Property [default](ByVal row As Integer, _
+    Default Public Property Item(ByVal row As Integer, _
                         ByVal Col As Integer) As Block
         Get
             Return Me.matrix(row, Col)

@@ -123,6 +123,26 @@ Module MyCommon
 
    End Sub
 
+   ''' <summary>
+   ''' Asks the player's name. A known name needs its password, a new one sets a password and
+   ''' joins the list; Cancel or a refused password keeps the player.
+   ''' </summary>
+   Public Sub UserGet()
+      GetInput.Initialise(Frm_SubMarine, "Enter your name", 12, Common.Q_AlphaNum, True, "Player")
+      Launch_SubFormS(Frm_SubMarine, GetInput)
+      Dim NewName As String = Common.Q_Answer
+      Common.User.UserListGet()
+      If NewName = "" Then
+         ' Cancel
+      ElseIf NewName = Common.Nobody OrElse Array.IndexOf(Common.NameList, NewName) >= 0 Then
+         If Common.User.PassOK(NewName) Then Common.UserName = NewName
+      ElseIf Common.User.NewPass(NewName) Then
+         Common.User.UserAdd(NewName)
+      End If
+      Common.User.LastUserPut()
+      Common.User.SoundGet()
+   End Sub
+
    Public Sub UserClassRemove()
 
       CommonDo.Do_GameRemove()

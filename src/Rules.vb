@@ -162,6 +162,20 @@ Module Rules
     Public Const R_Deb3 As Short = 9
     Public Const R_Deb4 As Short = 10
 
+    ' The hit rules by name, as the main timer reads them.
+    Public Enum HR As Short
+        Kill = R_Dies
+        Bounce = R_Boun
+        Move = R_Igno
+        [Stop] = R_NoUp
+        ReArm = R_Arms
+        Stamping = R_Stamp
+        Activate = R_StAc
+        TorpBang = R_Deb2
+        BangKill = R_Deb3
+        BangBelow = R_Deb4
+    End Enum
+
     'Drawing methods
     Public Const Draw_GradientEllipse As Integer = 1
     Public Const Draw_SmallSolidBlob As Integer = 2
@@ -169,6 +183,13 @@ Module Rules
     Public Const Draw_SolidRectangle As Integer = 4
     Public Const Draw_Image As Integer = 5
     Public Const Draw_Hole As Integer = 6
+
+    ''' <summary>
+    ''' The rules picture on the menu: the game's rules in a message box.
+    ''' </summary>
+    Public Sub Show()
+        MsgBox(My.Resources.Info, MsgBoxStyle.Information, MsgBoxTitle & " Rules")
+    End Sub
 
     Public Sub Process_Game_Params()
 

@@ -7,12 +7,25 @@ Module TrophyStuff
     Dim ThisUserName As String
     Public NoOfGames
 
-    Public Sub Trophy_GetList()
+    Const TrophyDummy As String = "00000000,Nobody,000,18 Mar 10"
+
+    ''' <summary>
+    ''' The saved games of every listed player, one line a game, best first.
+    ''' </summary>
+    Public Function Trophy_GetList() As String
         StackSub("Trophy_GetList")
-        If TrophyListGot Then Exit Sub
+        If Not TrophyListGot Then Trophy_Load()
+        Trophy_GetList = ""
+        For A13 As Short = 0 To NoOfGames
+            If TrophyList(A13) = TrophyDummy OrElse InStr(TrophyList(A13), ",") = 0 Then Continue For
+            Trophy_Split(A13)
+            Trophy_GetList &= TrophyPlayer & "  " & Format(TrophyScore, "#,##0") & "  level " & TrophyLevel & "  " & TrophyDate & vbCrLf
+        Next A13
+    End Function
+    Private Sub Trophy_Load()
         User.UserListGet()
         NoOfGames = 0
-        TrophyList(NoOfGames) = "00000000,Nobody,000,18 Mar 10"      'Dummy at the end
+        TrophyList(NoOfGames) = TrophyDummy                             'Dummy at the end
         For A16 As Short = 0 To NumberOfUsers - 1
             ThisUserName = NameList(A16)
             Dim No As Short
