@@ -52,10 +52,12 @@ Public Class Frm_SubMarine
             Timer_Main.Enabled = False
             Exit Sub
         End If
-        ' The sky is painted on the first tick only, and the tick count starts from zero there.
+        ' The sky is painted on the first tick only, and the tick count and every ticker start from
+        ' zero there, so a game started after another waits no longer than the first one did.
         If OnceOnly Then
             PaintSky()
             TimerTick = 0
+            TickAir = 0 : TickTorp = 0 : TickYacht = 0 : TickSub = 0 : TickShip = 0 : TickBomb = 0
             OnceOnly = False
         End If
 
