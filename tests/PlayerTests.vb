@@ -1,0 +1,39 @@
+Imports Submarine
+
+''' <summary>Choosing the player: the users list and the stored password that PassOK checks.</summary>
+Public Class PlayerTests
+
+  <Fact>
+  Public Sub AKnownPlayer_IsChosenOnlyWithTheRightPassword()
+    StartGame("", "Ann", "pw1")
+    Reply("Cy", "pw2")
+    Menu_SelectPlayerName()
+    Assert.Equal("Cy", UserName)
+    Reply("Ann", "wrong")
+    Menu_SelectPlayerName()
+    Assert.Equal("Cy", UserName)
+    Assert.Equal("Wrong password", Assert.Single(Messages))
+    Reply("Ann", "pw1")
+    Menu_SelectPlayerName()
+    Assert.Equal("Ann", UserName)
+    Assert.Equal("Last=Ann", Split(Ini(), vbLf).Single(Function(Line) Line.StartsWith("Last=")).TrimEnd())
+    Assert.Contains("List=Ann:Cy:", Ini())
+  End Sub
+
+  <Fact>
+  Public Sub CancelOrNoPassword_KeepsThePlayer_AndNobodyIsNotListed()
+    StartGame("[Users]" & vbLf & "List=Bob:" & vbLf & "Last=Bob" & vbLf, "")
+    Reply("")
+    Menu_SelectPlayerName()
+    Assert.Equal("Bob", UserName)
+    Reply("Dee", "")
+    Menu_SelectPlayerName()
+    Assert.Equal("Bob", UserName)
+    Assert.Equal("New user cannot be created without a password", Assert.Single(Messages))
+    Reply("Nobody")
+    Menu_SelectPlayerName()
+    Assert.Equal("Nobody", UserName)
+    Assert.Contains("List=Bob:" & vbLf, Ini().Replace(vbCrLf, vbLf))
+  End Sub
+
+End Class
