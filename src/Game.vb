@@ -90,6 +90,7 @@ Public Sub Sub_ReArm()
 
         GotTorpH = 10 : GotTorpV = 20                       ' outta do it then
         Sprites(SubID).Hit = False                          ' be sure not hit
+        Sprites(SubID).RowInc = 0 : Sprites(SubID).ColInc = 0 ' nor pushing on into the grill
 
     End Sub
 Public Sub Sub_ImageUpdate(ByVal LevelInc As Short)

@@ -101,14 +101,17 @@ Public Class PlayTests
   End Sub
 
   <Fact>
-  Public Sub TouchingTheGrill_ReArms()
-    SubOut()
+  Public Sub TouchingTheGrill_ReArms_AndTheSubStillAnswersTheKeys()
+    Dim Sub1 As Sprite = SubOut()
     Press(Keys.Space)
     Assert.Equal(19, GotTorpV)
     Press(Keys.Right)
     Tick()
     Assert.Equal(20, GotTorpV)
     Assert.Equal(10, GotTorpH)
+    Dim Col As Short = Sub1.Col
+    Press(Keys.Left)
+    Assert.Equal(Col - 1, Sub1.Col)
   End Sub
 
   <Fact>
