@@ -228,7 +228,8 @@ Public Class Frm_SubMarine
     End Sub
 
     Private Sub But_Menu_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles But_Menu.Click
-        ' Saved first so Old Game can resume it.
+        ' The game stops behind the menu, and is saved first so Old Game can resume it.
+        Timer_Main.Enabled = False
         GameSave()
         Menu_On(True)
     End Sub

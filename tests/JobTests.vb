@@ -85,6 +85,7 @@ Public Class JobTests
     Dim Col As Short = Sprites(SubID).Col
     Userscore = 620
     Game.But_Menu.PerformClick()
+    Assert.False(Game.Timer_Main.Enabled)
     Assert.True(Game.Pan_Menu.Visible)
     Assert.True(Game.But_OldGame.Visible)
     Assert.Equal("&New Game", Game.But_NewGame.Text)
