@@ -133,7 +133,7 @@ Module MyCommon
       Dim NewName As String = Common.Q_Answer
       Common.User.UserListGet()
       If NewName = "" Then
-         ' Cancel
+         ' Cancel keeps the player (the list ends with an empty name, so this comes first)
       ElseIf NewName = Common.Nobody OrElse Array.IndexOf(Common.NameList, NewName) >= 0 Then
          If Common.User.PassOK(NewName) Then Common.UserName = NewName
       ElseIf Common.User.NewPass(NewName) Then
