@@ -41,7 +41,7 @@ Module TrophyStuff
     End Sub
     Public Function Trophy_GetRank() As String
         If Userscore = 0 Then Return ""
-        Trophy_GetList()
+        If Not TrophyListGot Then Trophy_Load()
         For A14 As Short = 0 To NoOfGames
             Trophy_Split(A14)                       'Get the items in the list into variables
             If Userscore >= TrophyScore AndAlso A14 = 0 Then Return "You are ranked number" & Str(A14 + 1)
