@@ -175,8 +175,8 @@ Public Class Frm_SubMarine
 
     Private Sub Me_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         C_INIputFormPosn(Me, MsgBoxTitle)
-        ' Only a game in progress is saved.
-        If Userscore > 0 Then
+        ' Only a game in progress is saved; behind the menu a game is saved already or only offered.
+        If Userscore > 0 AndAlso Not Pan_Menu.Visible Then
             GameSave()
         End If
         Debug_Put()

@@ -407,6 +407,7 @@ Public Sub GameResume()
 
         Call GameLoad()
         PrevLevel = Level                                   ' keep the saved lives
+        Frm_SubMarine.Lab_Level.Text = "Level " & CStr(Level) ' GameShowStatus writes it on a change only
         Call GameRun()
 
     End Sub

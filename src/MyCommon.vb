@@ -125,7 +125,8 @@ Module MyCommon
 
    ''' <summary>
    ''' Asks the player's name. A known name needs its password, a new one sets a password and
-   ''' joins the list; Cancel or a refused password keeps the player.
+   ''' joins the list; Cancel or a refused password keeps the player. The chosen player's sound
+   ''' setting and saved score are then read, so the menu can offer that player's saved game.
    ''' </summary>
    Public Sub UserGet()
       GetInput.Initialise(Frm_SubMarine, "Enter your name", 12, Common.Q_AlphaNum, True, "Player")
@@ -140,7 +141,7 @@ Module MyCommon
          Common.User.UserAdd(NewName)
       End If
       Common.User.LastUserPut()
-      Common.User.SoundGet()
+      Common.User.UserInfoGet()
    End Sub
 
    Public Sub UserClassRemove()

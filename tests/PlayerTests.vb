@@ -1,6 +1,9 @@
 Imports Submarine
 
-''' <summary>Choosing the player: the users list and the stored password that PassOK checks.</summary>
+''' <summary>
+''' Choosing the player: the users list, the stored password that PassOK checks, and the menu for
+''' the chosen player's saved game and sound setting.
+''' </summary>
 Public Class PlayerTests
 
   <Fact>
@@ -34,6 +37,26 @@ Public Class PlayerTests
     Menu_SelectPlayerName()
     Assert.Equal("Nobody", UserName)
     Assert.Contains("List=Bob:" & vbLf, Ini().Replace(vbCrLf, vbLf))
+  End Sub
+
+  <Fact>
+  Public Sub AGameSavedAtExit_IsOfferedAfterARestart_AndResumesItsLevelAndLives()
+    Dim Game = StartGame("[Users]" & vbLf & "List=Bob:" & vbLf & "Last=Bob" & vbLf, "")
+    NewGame()
+    Tick(12)
+    Userscore = 620
+    Tick()
+    Game.But_Exit.PerformClick()
+    Game = StartGame(Ini(), "")
+    Assert.True(Game.But_OldGame.Visible)
+    Assert.Equal("&New Game", Game.But_NewGame.Text)
+    Game.But_Exit.PerformClick()
+    Game = StartGame(Ini(), "")
+    Menu_OldGame()
+    Fireworks()
+    Assert.Equal("Level 2", Game.Lab_Level.Text)
+    Assert.Equal("4 lives", Game.Lab_Lives.Text)
+    Assert.Equal("Score 620", Game.Lab_Score.Text)
   End Sub
 
 End Class
