@@ -204,7 +204,8 @@ Public Class Frm_SubMarine
     End Sub
 
     Private Sub But_Menu_SelectPlayerName_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles But_Menu_SelectPlayerName.Click
-        Menu_SelectPlayerName()
+        ' The menu is shown anew, so it offers the chosen player's game and sound setting.
+        Menu_On(True)
     End Sub
 
     Private Sub But_Menu_Rules_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles But_Menu_Rules.Click

@@ -11,13 +11,9 @@ Public Module Frm_Menu
         Frm_SubMarine.Pan_Menu.Visible = ShowMenu
         If ShowMenu Then
             Menu_SelectPlayerName()
-            If SoundFlag Then
-                ' Both sound buttons sit at the same spot, so the one brought to front is the one
-                ' the player sees.
-                Frm_SubMarine.But_SoundOn2Off.BringToFront()
-            Else
-                Frm_SubMarine.But_SoundOff2On.BringToFront()
-            End If
+            ' Both sound buttons sit at the same spot; only the one for the player's setting shows.
+            Frm_SubMarine.But_SoundOn2Off.Visible = SoundFlag
+            Frm_SubMarine.But_SoundOff2On.Visible = Not SoundFlag
             ' A positive Userscore means a game is in progress that can be resumed; with none,
             ' only Start Game is offered.
             If Userscore > 0 Then

@@ -59,4 +59,19 @@ Public Class PlayerTests
     Assert.Equal("Score 620", Game.Lab_Score.Text)
   End Sub
 
+  <Fact>
+  Public Sub AfterASwitch_TheMenuShowsTheNewPlayersGameAndSound()
+    Dim Game = StartGame("[Users]" & vbLf & "List=Bob:" & vbLf & "Last=Bob" & vbLf & "[Bob Game]" & vbLf & "Score=5" & vbLf, "")
+    Click("But_SoundOn2Off_Click")
+    Reply("Cy", "pw2")
+    Click("But_Menu_SelectPlayerName_Click")
+    Assert.False(Game.But_OldGame.Visible)
+    Assert.Equal("&Start Game", Game.But_NewGame.Text)
+    Assert.True(Game.But_SoundOn2Off.Visible)
+    Assert.False(Game.But_SoundOff2On.Visible)
+    Click("But_SoundOn2Off_Click")
+    Assert.True(Game.But_SoundOff2On.Visible)
+    Assert.Equal("False", C_INIgetSK("Cy", "Sound", ""))
+  End Sub
+
 End Class
