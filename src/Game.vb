@@ -407,7 +407,6 @@ Public Sub GameResume()
 
         Call GameLoad()
         PrevLevel = Level                                   ' keep the saved lives
-        Frm_SubMarine.Lab_Level.Text = "Level " & CStr(Level) ' GameShowStatus writes it on a change only
         Call GameRun()
 
     End Sub
@@ -449,10 +448,11 @@ Public Sub GameShowStatus()
         ' if not first time, user gains a life
 
         If PrevLevel > 0 Then Com_Sound("life")
-        Lives += 1 : PrevLevel = Level : Frm_SubMarine.Lab_Level.Text = "Level " & CStr(Level)
+        Lives += 1 : PrevLevel = Level
     End If
 
     ' refresh status
+    Frm_SubMarine.Lab_Level.Text = "Level " & CStr(Level)
     Frm_SubMarine.Lab_Lives.Text = CStr(Lives) & " lives"
     Frm_SubMarine.Lab_Ranking.Text = Trophy_GetRank()
     Frm_SubMarine.Lab_Ranking.Visible = (Frm_SubMarine.Lab_Ranking.Text <> "")
