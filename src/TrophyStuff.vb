@@ -25,6 +25,7 @@ Module TrophyStuff
     Private Sub Trophy_Load()
         User.UserListGet()
         NoOfGames = 0
+        ReDim TrophyList(NoOfGames)
         TrophyList(NoOfGames) = TrophyDummy                             'Dummy at the end
         For A16 As Short = 0 To NumberOfUsers - 1
             ThisUserName = NameList(A16)
@@ -32,6 +33,7 @@ Module TrophyStuff
             No = C_INIgetSK(ThisUserName, "Last", "0")
             For A17 As Short = 1 To No
                 NoOfGames += 1
+                ReDim Preserve TrophyList(NoOfGames)
                 TrophyList(NoOfGames) = C_INIgetSK(ThisUserName, A17, "¬")
             Next A17
         Next A16
@@ -44,7 +46,7 @@ Module TrophyStuff
         If Not TrophyListGot Then Trophy_Load()
         For A14 As Short = 0 To NoOfGames
             Trophy_Split(A14)                       'Get the items in the list into variables
-            If Userscore >= TrophyScore AndAlso A14 = 0 Then Return "You are ranked number" & Str(A14 + 1)
+            If Userscore >= TrophyScore Then Return "You are ranked number" & Str(A14 + 1)
         Next A14
         Return ""
     End Function

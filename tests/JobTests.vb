@@ -64,12 +64,13 @@ Public Class JobTests
   <Fact>
   Public Sub GameOver_ShowsTheScoreStoresTheTrophyAndRemovesTheSavedGame()
     Dim Game = StartGame("[Users]" & vbLf & "List=Bob:" & vbLf & "Last=Bob" & vbLf & "[Bob Game]" & vbLf & "Score=5" & vbLf, "")
+    Userscore = 300 : Level = 1 : GameScorePut()
     NewGame()
     Tick(12)
     Userscore = 250 : Lives = 0
     Tick()
     Assert.False(Game.Timer_Main.Enabled)
-    Assert.StartsWith("Game over, final score 250", Game.Lab_InfoBox.Text)
+    Assert.Equal("Game over, final score 250" & vbCr & "You are ranked number 2", Game.Lab_InfoBox.Text)
     Assert.DoesNotContain("[Bob Game]", Ini())
     Assert.Contains("Bob  250  level 1", TrophyStuff.Trophy_GetList())
     Assert.Equal(0, Userscore)
@@ -111,13 +112,18 @@ Public Class JobTests
 
   <Fact>
   Public Sub Trophies_ListTheGamesBestFirst()
-    StartGame("[Users]" & vbLf & "List=Bob:Ann:" & vbLf & "Last=Bob" & vbLf, "")
+    Dim Seed As String = "[Users]" & vbLf & "List=Bob:Ann:Cy:" & vbLf & "Last=Bob" & vbLf & "[Cy]" & vbLf & "Last=1000" & vbLf
+    For Game As Integer = 1 To 1000
+      Seed &= Game & "=00000010,Cy,1,15 Dec 26" & vbLf
+    Next
+    StartGame(Seed, "")
     Userscore = 300 : Level = 1 : GameScorePut()
     UserName = "Ann" : Userscore = 1200 : Level = 3 : GameScorePut()
     Dim Lines() As String = Split(TrophyStuff.Trophy_GetList(), vbCrLf)
     Assert.Equal("Ann  1,200  level 3  " & Format(Now, "dd MMM yy"), Lines(0))
     Assert.Equal("Bob  300  level 1  " & Format(Now, "dd MMM yy"), Lines(1))
-    Assert.Equal("", Lines(2))
+    Assert.Equal("Cy  10  level 1  15 Dec 26", Lines(1001))
+    Assert.Equal("", Lines(1002))
   End Sub
 
   <Fact>
