@@ -105,7 +105,7 @@ Error_Renamed:
         StackSub("Do_BombLaunch")
         On Error GoTo Error_Renamed
         If ThisSprite.LiveBombs >= ThisType.MaxBombs Then Exit Sub
-        If LiveGroups(6) >= LevBombs(Level) Then Exit Sub
+        If LiveGroups(6) >= LevBombs(Math.Min(Level, UBound(LevBombs))) Then Exit Sub
         If Ticking(TickBomb, 0.5F) Then Exit Sub
         If C_Chance(1, 3) Then Exit Sub
         Row = CShort(SeaLevel - 2)
@@ -120,7 +120,7 @@ Error_Renamed:
         ' The ID must be captured before Do_Sprite_New, because that call replaces SpriteID and
         ' ThisSprite with the new bomb.
         Origin = SpriteID
-        Do_Sprite_New(9, Row, Col, CShort(-LevBombInc(Level)), 0S, True)
+        Do_Sprite_New(9, Row, Col, CShort(-LevBombInc(Math.Min(Level, UBound(LevBombInc)))), 0S, True)
         ThisSprite.Origin = Origin
         Gmatrix.Sprite_Create(Row, Col)
         TickReSet(TickBomb)

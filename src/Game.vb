@@ -14,7 +14,7 @@ Public Const TorpReturn As Short = 3
     Public LevBombs() As Short = New Short() {0, 1, 2, 2, 3, 3, 4, 4, 5, 5, 6, 6, 7, 7, 8, 8, 9, 9, 10, 10, 11}
     ''' <summary>
     ''' Per-level tables indexed by Common.Level. Index 0 is unused, so the 21 entries cover levels
-    ''' 1 to 20.
+    ''' 1 to 20; higher levels use level 20's entry.
     ''' </summary>
     Public LevShipY() As Short = New Short() {0, 1, 1, 1, 1, 2, 2, 2, 3, 3, 3, 4, 4, 4, 5, 5, 5, 6, 6, 7, 8}
     Public LevShipR() As Short = New Short() {0, 1, 1, 2, 2, 2, 3, 3, 3, 4, 4, 4, 5, 5, 5, 6, 6, 6, 7, 7, 8}
@@ -179,7 +179,7 @@ Public Function Game_RowAboveMaxProcess() As Boolean
             Case 4
                 If Common.Level > 3 Then
                     ' auto refire torps when moved up top
-                    ThisSprite.RowInc = -LevBombInc(Common.Level) : ThisSprite.RowFract = SeaLevel * 100
+                    ThisSprite.RowInc = -LevBombInc(Math.Min(Common.Level, UBound(LevBombInc))) : ThisSprite.RowFract = SeaLevel * 100
                     ThisSprite.Hit = False
                     Gmatrix.Sprite_Move(Row, Col, SeaLevel, Col) ' so reset will work
                     Return True
@@ -221,8 +221,8 @@ Public Sub Ship_Launch()
 
         ' try for middling ship
 
-        If Common.C_Chance(2, 3) AndAlso LiveTypes(3) < LevShipY(Common.Level) Then Return CShort(3)
-        If LiveTypes(2) < LevShipR(Common.Level) Then Return CShort(2)
+        If Common.C_Chance(2, 3) AndAlso LiveTypes(3) < LevShipY(Math.Min(Common.Level, UBound(LevShipY))) Then Return CShort(3)
+        If LiveTypes(2) < LevShipR(Math.Min(Common.Level, UBound(LevShipR))) Then Return CShort(2)
         Return Nothing
     End Function
     Private Sub Ship_Launch2()
@@ -438,7 +438,7 @@ Public Sub GameRun()
 Public Sub GameShowStatus()
     ' new level?
 
-    Level = CShort((Userscore / 500) - 0.5 + 1)
+    Level = CShort(Int(Userscore / 500) + 1)
     If Level = 0 Then Level = 1
 
     ' A jump of several levels at once still adds only one life. The first pass (PrevLevel 0) also

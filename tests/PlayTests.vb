@@ -123,10 +123,18 @@ Public Class PlayTests
     Tick()
     Assert.Equal("Level 2", Game.Lab_Level.Text)
     Assert.Equal("4 lives", Game.Lab_Lives.Text)
+    Userscore = 1000
+    Tick()
+    Assert.Equal("Level 3", Game.Lab_Level.Text)
     Userscore = 1600
     Tick()
     Assert.Equal("Level 4", Game.Lab_Level.Text)
-    Assert.Equal("5 lives", Game.Lab_Lives.Text)
+    Assert.Equal("6 lives", Game.Lab_Lives.Text)
+    ' Past level 20 the ships and depth charges keep coming as at level 20.
+    Userscore = 10500
+    Tick(30)
+    Assert.Equal("Level 22", Game.Lab_Level.Text)
+    Assert.True(LiveGroups(G_ShipR) + LiveGroups(G_ShipY) + LiveGroups(G_Yacht) > 0)
   End Sub
 
   <Fact>
