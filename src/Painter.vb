@@ -65,11 +65,11 @@ Module Painter
          Case Is >= Rules.SeaLevel   'sky, 1 image
             PaintTheImage(Row, Col, Rules.SkyZap)
          ' A block starting below sea level but reaching it gets both backgrounds. With SeaLevel
-         ' 20, RowHeight 3 and Row 18, sky is painted from row 20 for 3 rows and sea from row 18
+         ' 20, RowHeight 3 and Row 18, sky is painted from row 20 for 1 row and sea from row 18
          ' for 2 rows.
          Case Is >= Rules.SeaLevel - Rules.ThisType.RowHeight + 1
             'part sea part sky = 2 imges
-            PaintTheImage(Rules.SeaLevel, Col, Rules.SkyZap, Rules.ThisType.RowHeight)
+            PaintTheImage(Rules.SeaLevel, Col, Rules.SkyZap, CShort(Row + Rules.ThisType.RowHeight - Rules.SeaLevel))
             PaintTheImage(Row, Col, Rules.SeaZap, CShort(Rules.SeaLevel - Row))
          Case Else   'sea, 1 image
             PaintTheImage(Row, Col, Rules.SeaZap)
@@ -210,7 +210,7 @@ Module Painter
       Rectangle(0, 0, Rules.MatrixMaxRplus, Rules.MatrixMinC, Color.NavajoWhite)
 
       'Top margin
-      Rectangle(Rules.MatrixMaxR, 0, Rules.MatrixMaxRplus, Rules.MatrixMaxCplus, Color.NavajoWhite)
+      Rectangle(CShort(Rules.MatrixMaxR + 1), 0, Rules.MatrixMaxRplus, Rules.MatrixMaxCplus, Color.NavajoWhite)
 
       'Bottom margin
       Rectangle(0, 0, Rules.MatrixMinR, Rules.MatrixMaxCplus, Color.NavajoWhite)
