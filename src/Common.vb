@@ -146,7 +146,7 @@ Module Common
   End Function
 
   Public Function Sright(ByVal Cstring As String, ByVal Num As Short) As String
-    Return Mid(Cstring, Len(Cstring) - Num)
+    Return Mid(Cstring, Len(Cstring) - Num + 1)
   End Function
 
   Public Function Sleft(ByVal Cstring As String, ByVal Num As Short) As String

@@ -183,7 +183,6 @@ Error_Renamed:
         End If
         ThisSprite.RowInc = RowInc
         ThisSprite.ColInc = ColInc
-        Gmatrix.Sprite_Move(Row, Col, RowNew, ColNew)
         'for targided only
         If Sprites(SpriteID) Is Nothing = False Then
             Gmatrix.Sprite_Move(Row, Col, RowNew, ColNew)
