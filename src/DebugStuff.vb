@@ -16,10 +16,10 @@ Module DebugStuff
 
     Private Master As Form
 
-    Private Key As Short = 0
+    Private Key As Integer = 0
     Private Slot As Short = 0
     Private Const SlotMax As Int16 = 1000
-    Private KeyArray(SlotMax) As Short
+    Private KeyArray(SlotMax) As Integer
     Private DatArray(SlotMax) As String
 
     Public Sub StackMain(ByVal Name As String)
@@ -83,7 +83,7 @@ Module DebugStuff
     End Sub
 
     Public Sub D_one(ByVal Title As String, ByVal Row As Short, ByVal Col As Short)
-        If Debugging = False Then Exit Sub
+        If Debugging = False AndAlso Debug1 = False Then Exit Sub
         ThisBlock = Gmatrix.Item(Row, Col)
         If ThisBlock Is Nothing Then
             DebugStore(Title & " @" & Row & "," & Col & ": Empty")
