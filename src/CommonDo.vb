@@ -14,7 +14,7 @@ Module CommonDo
         On Error GoTo Error_Renamed
         ' Stops a fourth shot of this type while three are live.
         If LiveTypes(Type) > 2 Then Exit Sub
-        Com_Sound("shoot")
+        Com_Sound(K_Soundshoot)
         Col = LaunchCol + 1
         Row = LaunchRow
         TargetMinusLaunchCol = TargetCol - Col
@@ -113,7 +113,7 @@ Error_Renamed:
         ' This exit comes before the LiveBombs increment, so a refused bomb leaves the count
         ' unchanged.
         If Do_InDrawArea(Row, Col) = False Then Exit Sub
-        Com_Sound("Bombsdrop")
+        Com_Sound(K_SoundBombsdrop)
         ' Counted on the launcher while ThisSprite still refers to it. Do_Sprite_UnPaintKill
         ' undoes this through the bomb's Origin.
         ThisSprite.LiveBombs += 1S

@@ -39,7 +39,7 @@ Public Class Frm_SubMarine
         Timer_Main.Interval = 100
         ' 1000 ms / 100 ms gives 10 ticks per second.
         TicksPerSec = 1000 / Timer_Main.Interval
-        Com_Sound("bubble")
+        Com_Sound(K_SoundBubble)
     End Sub
 
     Private Sub Timer_Main_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Timer_Main.Tick
@@ -98,7 +98,7 @@ Public Class Frm_SubMarine
                             ThisSprite.Hit = False
                             ThisSprite.RowInc = 0
                         Case HR.TorpBang, HR.BangKill, HR.BangBelow
-                            Com_Sound("explode")
+                            Com_Sound(K_SoundExplode)
                             Do_Sprite_UnPaintKill()
                             ' Points count only when nonzero.
                             If ThisType.Points Then
@@ -141,7 +141,7 @@ Public Class Frm_SubMarine
 
     Public Sub ShowGameOver()
 
-        Com_Sound("fog")
+        Com_Sound(K_SoundFog)
         ' Adding 0 reads the current score without changing it.
         Lab_InfoBox.Text = "Game over, final score " & User_ScoreAdd(0) & vbCr & TrophyStuff.Trophy_GetRank()
         Lab_InfoBox.Visible = True

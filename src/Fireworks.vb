@@ -16,7 +16,7 @@ Module Fireworks
         ' and 13 / 2 = 6.5 gives 6.
         RowR = MatrixMaxRplus / 2
         ColR = MatrixMaxCplus / 2
-        Com_Sound("explode")
+        Com_Sound(K_SoundExplode)
         FirePhase = -1
         ExitTimer = False
         Frm_SubMarine.Tim_Fireworks.Enabled = True

@@ -118,11 +118,11 @@ Public Sub Sub_ImageUpdate(ByVal LevelInc As Short)
                 ThisType.ImagesUpdate(My.Resources.SubLeft3, My.Resources.SubRight3)
             Case 4
                 ThisType.ImagesUpdate(My.Resources.SubLeft4, My.Resources.SubRight4)
-                Com_Sound("airlow")
+                Com_Sound(K_SoundAirLow)
             ' Also catches a negative AirLevel. It returns before the redraw and the TickAir
             ' reset, and leaves SubID at 0.
             Case Else
-                Com_Sound("fog")
+                Com_Sound(K_SoundFog)
                 Do_StampActivate()
                 SubID = 0 : Exit Sub                        ' none left
         End Select
@@ -447,7 +447,7 @@ Public Sub GameShowStatus()
 
         ' if not first time, user gains a life
 
-        If PrevLevel > 0 Then Com_Sound("life")
+        If PrevLevel > 0 Then Com_Sound(K_SoundLives)
         Lives += 1 : PrevLevel = Level
     End If
 
