@@ -47,8 +47,8 @@ Module DebugStuff
     End Sub
 
     Public Sub D_InfoDisplay(ByVal UserName As String, Optional ByVal Info As String = "")
-        If UserName = "Vbug" Then
-            MsgBox("MyINIfolder=" & INI_File & " vsn " & 1 & vbCr & _
+        If UserName = DebugUser Then
+            MsgBox("MyINIfolder=" & INI_File & " vsn " & INIversion & vbCr & _
                                         "DebugINI=" & DebugINI & vbCr & Info, MsgBoxStyle.Information, MsgBoxTitle & " " & UserName)
         End If
     End Sub

@@ -13,7 +13,7 @@ Public Class Frm_SubMarine
         ' The INI folder must exist before the saved form position is read from it.
         C_CreateMyINIfolder()
         C_INIgetFormPosn(Me, MsgBoxTitle)
-        Text = MsgBoxTitle + "  Vsn 1.8"
+        Text = MsgBoxTitle + Version
 
         DebugInit(Me)
 

@@ -35,7 +35,7 @@ Public Class UserClass
         End If
     End Function
     Public Function PassOK(ByVal User As String) As Boolean         'See if sensible password for log on
-        If User = "Nobody" Then Return True                         'No security for Nobody
+        If User = Nobody Then Return True                           'No security for Nobody
         Me.GetPass(User)                                            'Get User's password
         If Me.Passwd = "" Then                                      'If no password
             Return Me.Corrupt(User)                                 'He's lying
@@ -80,12 +80,12 @@ Public Class UserClass
     End Function
     Private Sub GetPass(ByVal User As String)        'Get the password
         Me.Passwd = Me.Crypt(C_INIgetSK(User, "Dat", ""))           'And decrypt it
-        If User = "Admin" Then                        'Hope to change sometimes
+        If User = AdminUser Then                      'Hope to change sometimes
             If Me.Passwd = "" Then Me.Passwd = "admin"
         End If
     End Sub
     Private Sub PutPass(ByVal User As String, ByVal Passwd As String)        'Set the password
-        If User = "Nobody" Then Exit Sub              'Can't set password for Nobody
+        If User = Nobody Then Exit Sub                'Can't set password for Nobody
         Dim A16 As String
         A16 = Me.Crypt(Passwd)
         C_INIputSK(User, "Dat", A16)                  'Encrypt and put in file
@@ -114,7 +114,7 @@ Public Class UserClass
         UserName = NewOne
     End Sub
     Public Sub LastUserGet()
-        UserName = C_INIgetSK("Users", "Last", "Nobody")
+        UserName = C_INIgetSK("Users", "Last", Nobody)
     End Sub
     Public Sub LastUserPut()
         If UserNone() Then Exit Sub
@@ -131,12 +131,12 @@ Public Class UserClass
     End Sub
 
     Public Function UserNoneMsg(Optional ByVal Message As String = "") As Boolean    'Set when no user wanted.  Warn
-        If UserName = "Nobody" Then MsgBox("User name is set to 'Nobody'." & _
+        If UserName = Nobody Then MsgBox("User name is set to 'Nobody'." & _
                   vbCr & "No information will be saved." & vbCr & Message, MsgBoxStyle.Exclamation, MsgBoxTitle & " Warning")
-        Return UserName = "Nobody"
+        Return UserName = Nobody
     End Function
     Public Function UserNone() As Boolean                               'Set when no user wanted.
-        Return UserName = "Nobody"
+        Return UserName = Nobody
     End Function
     Public Sub UserInfoPut()
         UserClassInfoPut()
@@ -183,7 +183,7 @@ Public Class UserClass
     End Sub
     Public Function AdminModeOn() As Boolean
         If Me.AdminModeV Then Return True
-        Me.AdminModeV = Me.PassOK("Admin")                       'You can't be admin without the admin password
+        Me.AdminModeV = Me.PassOK(AdminUser)                    'You can't be admin without the admin password
         Return Me.AdminModeV
     End Function
 
