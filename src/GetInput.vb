@@ -36,11 +36,11 @@ Public Class GetInput
             ' letters".
             Lab_Rules.Text = "Up to" & Str(MaxLen)
             Select Case Rule
-                Case 1
+                Case Q_Numeric
                     Lab_Rules.Text = Lab_Rules.Text & " numbers"
-                Case 2
+                Case Q_Alpha
                     Lab_Rules.Text = Lab_Rules.Text & " letters"
-                Case 3, 4
+                Case Q_AlphaNum, Q_Password
                     Lab_Rules.Text = Lab_Rules.Text & " letters and numbers"
             End Select
         Else
@@ -60,11 +60,11 @@ Public Class GetInput
         End If
         ' A Rule outside 1 to 4 refuses every printable key.
         Select Case Rule
-            Case 1
+            Case Q_Numeric
                 If Char.IsNumber(e.KeyChar) Then Exit Sub 'integer value
-            Case 2
+            Case Q_Alpha
                 If Char.IsLetter(e.KeyChar) Then Exit Sub 'alpha value
-            Case 3, 4
+            Case Q_AlphaNum, Q_Password
                 If Char.IsLetterOrDigit(e.KeyChar) Then Exit Sub 'alpha value
         End Select
         e.Handled = True 'invalid
@@ -73,7 +73,7 @@ Public Class GetInput
 
     Private Sub But_OK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles But_OK.Click
         ' Rule 4 accepts capitals while typing and only lowers them here.
-        If Rule = 4 Then
+        If Rule = Q_Password Then
             Q_Answer = LCase(Txt_Answer.Text)
         Else
             Q_Answer = Txt_Answer.Text

@@ -70,7 +70,7 @@ Public Class UserClass
         End If
     End Function
     Private Function AskPass(ByVal User As String, ByVal Mess As String, ByVal Title As String) As Boolean      'Asking for password (or want it set)
-        GetInput.Initialise(Me.Caller, Mess, 12, 4, True, Title)
+        GetInput.Initialise(Me.Caller, Mess, 12, Q_Password, True, Title)
         Launch_SubFormS(Me.Caller, GetInput)                                         'Ask whether he wants a password
         If Q_Answer = "" Then
             Return False                                                        'Quit
