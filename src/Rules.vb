@@ -198,79 +198,79 @@ Module Rules
         'Types[] can be altered externally using this module
 
         '               Type    GroupID Points,Mnr&Mxr  Wdth&Hgt    ImageLeft / ImageRight  MaxBombs / NoOfMoves
-        Mimage(10, 3, -90, 0, 0, 4, 2, My.Resources.YachtLeft, My.Resources.YachtRight, 0, 0)   'Float Yacht 
-        Mimage(2, 7, 50, 0, 0, 8, 4, My.Resources.ShipRedLeftP, My.Resources.ShipRedRightP, 5, 0)   'Float Ship Red
-        Mimage(3, 2, 30, 0, 0, 8, 4, My.Resources.ShipYellowLeft, My.Resources.ShipYellowRight, 1, 0) 'Float Ship Yellow
-        Mimage(4, 4, 0, 0, SeaLevel + 2, 1, 2, My.Resources.TorpedoP, My.Resources.TorpedoP, 0, 2) 'Torpedo
-        Mimage(17, 4, 0, 0, 0, 2, 1, My.Resources.TorpH, My.Resources.TorpH, 0, 0) 'Torpedo Head on
-        Mimage(9, 6, 0, 0, 0, 2, 1, My.Resources.DepthCharge, My.Resources.DepthCharge, 0, 0) 'Depth Charge
-        Mimage(19, 0, 0, 0, 0, 0, 0, My.Resources.DepthCharge, My.Resources.DepthCharge, 0, 0) 'Stamp
-        ' Must be set before Mimage(1, ...), which takes it as the Sub width.
+        Mimage(T_Yacht, G_Yacht, -90, 0, 0, 4, 2, My.Resources.YachtLeft, My.Resources.YachtRight, 0, 0)   'Float Yacht 
+        Mimage(T_ShipR, G_ShipR, 50, 0, 0, 8, 4, My.Resources.ShipRedLeftP, My.Resources.ShipRedRightP, 5, 0)   'Float Ship Red
+        Mimage(T_ShipY, G_ShipY, 30, 0, 0, 8, 4, My.Resources.ShipYellowLeft, My.Resources.ShipYellowRight, 1, 0) 'Float Ship Yellow
+        Mimage(T_Torps, G_Torps, 0, 0, SeaLevel + 2, 1, 2, My.Resources.TorpedoP, My.Resources.TorpedoP, 0, 2) 'Torpedo
+        Mimage(T_TorpH, G_Torps, 0, 0, 0, 2, 1, My.Resources.TorpH, My.Resources.TorpH, 0, 0) 'Torpedo Head on
+        Mimage(T_Bombs, G_Bombs, 0, 0, 0, 2, 1, My.Resources.DepthCharge, My.Resources.DepthCharge, 0, 0) 'Depth Charge
+        Mimage(T_Stamp, 0, 0, 0, 0, 0, 0, My.Resources.DepthCharge, My.Resources.DepthCharge, 0, 0) 'Stamp
+        ' Must be set before Mimage(T_Subma, ...), which takes it as the Sub width.
         SubWidth = 7
 
         'Different ways of specifying images, component by component or whole object
-        Mimage(1, 1, 0, 0, SeaLevel + 2, SubWidth, 3, My.Resources.SubLeft, My.Resources.SubRight, 0, 4) 'Submarine All in one
-        ' Set after Mimage because Mimage replaces Types(1). A sprite copies this value when it is
+        Mimage(T_Subma, G_Subma, 0, 0, SeaLevel + 2, SubWidth, 3, My.Resources.SubLeft, My.Resources.SubRight, 0, 4) 'Submarine All in one
+        ' Set after Mimage because Mimage replaces Types(T_Subma). A sprite copies this value when it is
         ' created, so later changes do not reach existing sprites.
-        Types(1).StampWhenHitGroup = 8
+        Types(T_Subma).StampWhenHitGroup = G_Rocks
         SubColTorpL = -3
-        ' Reads the width of Types(1), so it must follow Mimage(1, ...).
-        SubColTorpR = Types(1).ColWidth + 1
+        ' Reads the width of Types(T_Subma), so it must follow Mimage(T_Subma, ...).
+        SubColTorpR = Types(T_Subma).ColWidth + 1
         ' Types 5 to 8 differ only in the colour field of their single 1x1 layer.
-        Paint(5, "00 00 00 5", "2 3 1 1 0 0") 'Sub pieces each redrawn from above whole object
-        Paint(6, "00 00 00 5", "2 4 1 1 0 0")
-        Paint(7, "00 00 00 5", "2 6 1 1 0 0")
-        Paint(8, "00 00 00 5", "2 7 1 1 0 0")
+        Paint(T_Deb1, "00 00 00 5", "2 3 1 1 0 0") 'Sub pieces each redrawn from above whole object
+        Paint(T_Deb2, "00 00 00 5", "2 4 1 1 0 0")
+        Paint(T_Deb3, "00 00 00 5", "2 6 1 1 0 0")
+        Paint(T_Deb4, "00 00 00 5", "2 7 1 1 0 0")
 
         'Fire
-        Paint(11, "00 00 0 6", "2 3 1 1 0 0") 'Fire animated
+        Paint(T_Fire, "00 00 0 6", "2 3 1 1 0 0") 'Fire animated
 
         '___________________________________________________________________________________
-        HitRules_Set(1, 1, 2, 2)
-        HitRules_Set(1, 4, 10, 8)
-        HitRules_Set(1, 5, 10, 8)
-        HitRules_Set(1, 6, 7, 8)
-        HitRules_Set(1, 2, 10, 10)
-        HitRules_Set(1, 3, 9, 10)
-        HitRules_Set(1, 7, 10, 10)
-        HitRules_Set(1, 8, 10, 3)
-        HitRules_Set(1, 9, 5, 3)
-        HitRules_Set(4, 4, 10, 10)
-        HitRules_Set(4, 5, 10, 1)
-        HitRules_Set(4, 6, 10, 1)
-        HitRules_Set(4, 2, 1, 10)
-        HitRules_Set(4, 3, 1, 9)
-        HitRules_Set(4, 7, 1, 10)
-        HitRules_Set(4, 8, 8, 3)
-        HitRules_Set(4, 9, 3, 3)
-        HitRules_Set(5, 5, 1, 1)
-        HitRules_Set(5, 6, 1, 10)
-        HitRules_Set(5, 2, 1, 10)
-        HitRules_Set(5, 3, 1, 9)
-        HitRules_Set(5, 7, 1, 10)
-        HitRules_Set(5, 8, 1, 3)
-        HitRules_Set(5, 9, 3, 3)
-        HitRules_Set(6, 6, 1, 1)
-        HitRules_Set(6, 2, 1, 1)
-        HitRules_Set(6, 3, 1, 1)
-        HitRules_Set(6, 7, 1, 1)
-        HitRules_Set(6, 8, 10, 3)
-        HitRules_Set(6, 9, 3, 3)
-        HitRules_Set(2, 2, 3, 3)
-        HitRules_Set(2, 3, 3, 3)
-        HitRules_Set(2, 7, 3, 3)
-        HitRules_Set(2, 8, 8, 3)
-        HitRules_Set(2, 9, 3, 3)
-        HitRules_Set(3, 3, 3, 3)
-        HitRules_Set(3, 7, 3, 3)
-        HitRules_Set(3, 8, 8, 3)
-        HitRules_Set(3, 9, 3, 3)
-        HitRules_Set(7, 7, 3, 3)
-        HitRules_Set(7, 8, 8, 3)
-        HitRules_Set(7, 9, 3, 3)
-        HitRules_Set(8, 8, 3, 3)
-        HitRules_Set(8, 9, 3, 3)
-        HitRules_Set(9, 9, 3, 3)
+        HitRules_Set(G_Subma, G_Subma, R_Boun, R_Boun)
+        HitRules_Set(G_Subma, G_Torps, R_Deb4, R_Deb2)
+        HitRules_Set(G_Subma, G_Debri, R_Deb4, R_Deb2)
+        HitRules_Set(G_Subma, G_Bombs, R_StAc, R_Deb2)
+        HitRules_Set(G_Subma, G_ShipY, R_Deb4, R_Deb4)
+        HitRules_Set(G_Subma, G_Yacht, R_Deb3, R_Deb4)
+        HitRules_Set(G_Subma, G_ShipR, R_Deb4, R_Deb4)
+        HitRules_Set(G_Subma, G_Rocks, R_Deb4, R_Igno)
+        HitRules_Set(G_Subma, G_ReArm, R_Arms, R_Igno)
+        HitRules_Set(G_Torps, G_Torps, R_Deb4, R_Deb4)
+        HitRules_Set(G_Torps, G_Debri, R_Deb4, R_Dies)
+        HitRules_Set(G_Torps, G_Bombs, R_Deb4, R_Dies)
+        HitRules_Set(G_Torps, G_ShipY, R_Dies, R_Deb4)
+        HitRules_Set(G_Torps, G_Yacht, R_Dies, R_Deb3)
+        HitRules_Set(G_Torps, G_ShipR, R_Dies, R_Deb4)
+        HitRules_Set(G_Torps, G_Rocks, R_Deb2, R_Igno)
+        HitRules_Set(G_Torps, G_ReArm, R_Igno, R_Igno)
+        HitRules_Set(G_Debri, G_Debri, R_Dies, R_Dies)
+        HitRules_Set(G_Debri, G_Bombs, R_Dies, R_Deb4)
+        HitRules_Set(G_Debri, G_ShipY, R_Dies, R_Deb4)
+        HitRules_Set(G_Debri, G_Yacht, R_Dies, R_Deb3)
+        HitRules_Set(G_Debri, G_ShipR, R_Dies, R_Deb4)
+        HitRules_Set(G_Debri, G_Rocks, R_Dies, R_Igno)
+        HitRules_Set(G_Debri, G_ReArm, R_Igno, R_Igno)
+        HitRules_Set(G_Bombs, G_Bombs, R_Dies, R_Dies)
+        HitRules_Set(G_Bombs, G_ShipY, R_Dies, R_Dies)
+        HitRules_Set(G_Bombs, G_Yacht, R_Dies, R_Dies)
+        HitRules_Set(G_Bombs, G_ShipR, R_Dies, R_Dies)
+        HitRules_Set(G_Bombs, G_Rocks, R_Deb4, R_Igno)
+        HitRules_Set(G_Bombs, G_ReArm, R_Igno, R_Igno)
+        HitRules_Set(G_ShipY, G_ShipY, R_Igno, R_Igno)
+        HitRules_Set(G_ShipY, G_Yacht, R_Igno, R_Igno)
+        HitRules_Set(G_ShipY, G_ShipR, R_Igno, R_Igno)
+        HitRules_Set(G_ShipY, G_Rocks, R_Deb2, R_Igno)
+        HitRules_Set(G_ShipY, G_ReArm, R_Igno, R_Igno)
+        HitRules_Set(G_Yacht, G_Yacht, R_Igno, R_Igno)
+        HitRules_Set(G_Yacht, G_ShipR, R_Igno, R_Igno)
+        HitRules_Set(G_Yacht, G_Rocks, R_Deb2, R_Igno)
+        HitRules_Set(G_Yacht, G_ReArm, R_Igno, R_Igno)
+        HitRules_Set(G_ShipR, G_ShipR, R_Igno, R_Igno)
+        HitRules_Set(G_ShipR, G_Rocks, R_Deb2, R_Igno)
+        HitRules_Set(G_ShipR, G_ReArm, R_Igno, R_Igno)
+        HitRules_Set(G_Rocks, G_Rocks, R_Igno, R_Igno)
+        HitRules_Set(G_Rocks, G_ReArm, R_Igno, R_Igno)
+        HitRules_Set(G_ReArm, G_ReArm, R_Igno, R_Igno)
         HitRulesCheck()
     End Sub
 
@@ -302,20 +302,20 @@ Module Rules
         Types(Type).ImagesPut(Pic, Pic)
         Dim Item As Short 'make seperate layers at every fire level
         Item = 0
-        Types(Type).LayerItem_Put(Item, 0, 5)
-        Types(Type).LayerItem_Put(Item, 1, 0)
-        Types(Type).LayerItem_Put(Item, 2, Width)
-        Types(Type).LayerItem_Put(Item, 3, Height)
-        Types(Type).LayerItem_Put(Item, 4, 0)
-        Types(Type).LayerItem_Put(Item, 5, 0)
+        Types(Type).LayerItem_Put(Item, K_PicD, Draw_Image)
+        Types(Type).LayerItem_Put(Item, K_PicC, 0)
+        Types(Type).LayerItem_Put(Item, K_PicW, Width)
+        Types(Type).LayerItem_Put(Item, K_PicH, Height)
+        Types(Type).LayerItem_Put(Item, K_PicRO, 0)
+        Types(Type).LayerItem_Put(Item, K_PicCO, 0)
 
         Item += 1
-        Types(Type).LayerItem_Put(Item, 0, 6)
-        Types(Type).LayerItem_Put(Item, 1, 0)
-        Types(Type).LayerItem_Put(Item, 2, WidthH)
-        Types(Type).LayerItem_Put(Item, 3, HeightH)
-        Types(Type).LayerItem_Put(Item, 4, RowOffset)
-        Types(Type).LayerItem_Put(Item, 5, ColOffset)
+        Types(Type).LayerItem_Put(Item, K_PicD, Draw_Hole)
+        Types(Type).LayerItem_Put(Item, K_PicC, 0)
+        Types(Type).LayerItem_Put(Item, K_PicW, WidthH)
+        Types(Type).LayerItem_Put(Item, K_PicH, HeightH)
+        Types(Type).LayerItem_Put(Item, K_PicRO, RowOffset)
+        Types(Type).LayerItem_Put(Item, K_PicCO, ColOffset)
 
         Types(Type).LayersMisc_Put(2, Width, Height)
     End Sub
