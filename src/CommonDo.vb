@@ -1,6 +1,6 @@
 Module CommonDo
 
-    Dim Deb As Short = 5
+    Dim Deb As Short = T_Deb1
 
     Dim TargetMinusLaunchCol As Short
     Dim TargetMinusLaunchRow As Short
@@ -63,18 +63,18 @@ Error_Renamed:
         ' Select Case reads HitRule once. Each debris launch replaces ThisSprite and SpriteID, so
         ' after this returns they point at the last debris, not at the exploding sprite.
         Select Case ThisSprite.HitRule
-            Case 8
+            Case R_Deb2
                 Do_BangLaunch1(CShort(LastRow + 1), CShort(LastCol + 1), 1, 1)
                 Do_BangLaunch1(CShort(R - 1), CShort(LastCol + 1), -1, 1)
                 Do_BangLaunch1(CShort(LastRow + 1), CShort(C - 1), 1, -1)
                 Do_BangLaunch1(CShort(R - 1), CShort(C - 1), -1, -1)
-            Case 9
+            Case R_Deb3
                 Do_BangLaunch1(CShort(LastRow + 1), CShort(LastCol + 1), 1, 1)
                 Do_BangLaunch1(CShort(R - 1), CShort(LastCol + 1), -1, 1)
                 Do_BangLaunch1(CShort(LastRow + 1), CShort(C - 1), 1, -1)
                 Do_BangLaunch1(CShort(R - 0), CShort(C - 1), 0, -1)
                 Do_BangLaunch1(CShort(R - 1), CShort(C - 1), -1, -1)
-            Case 10
+            Case R_Deb4
                 Do_BangLaunch1(CShort(LastRow + 1), CShort(LastCol + 1), 1, 1)
                 Do_BangLaunch1(CShort(R - 0), CShort(LastCol + 1), 0, 1)
                 Do_BangLaunch1(CShort(R - 1), CShort(LastCol + 1), -1, 1)
@@ -98,14 +98,14 @@ Error_Renamed:
         ' Debris types cycle 5, 6, 7, 8 across all explosions, because Deb is kept at module
         ' level.
         Deb += 1S
-        If Deb > 8S Then Deb = 5S
+        If Deb > T_Deb4 Then Deb = T_Deb1
     End Sub
 
     Public Sub Do_BombLaunch()
         StackSub("Do_BombLaunch")
         On Error GoTo Error_Renamed
         If ThisSprite.LiveBombs >= ThisType.MaxBombs Then Exit Sub
-        If LiveGroups(6) >= LevBombs(Math.Min(Level, UBound(LevBombs))) Then Exit Sub
+        If LiveGroups(G_Bombs) >= LevBombs(Math.Min(Level, UBound(LevBombs))) Then Exit Sub
         If Ticking(TickBomb, 0.5F) Then Exit Sub
         If C_Chance(1, 3) Then Exit Sub
         Row = CShort(SeaLevel - 2)
@@ -120,7 +120,7 @@ Error_Renamed:
         ' The ID must be captured before Do_Sprite_New, because that call replaces SpriteID and
         ' ThisSprite with the new bomb.
         Origin = SpriteID
-        Do_Sprite_New(9, Row, Col, CShort(-LevBombInc(Math.Min(Level, UBound(LevBombInc)))), 0S, True)
+        Do_Sprite_New(T_Bombs, Row, Col, CShort(-LevBombInc(Math.Min(Level, UBound(LevBombInc)))), 0S, True)
         ThisSprite.Origin = Origin
         Gmatrix.Sprite_Create(Row, Col)
         TickReSet(TickBomb)
@@ -288,7 +288,7 @@ Error_Renamed:
     Public Sub Do_SayDie()
         StackSub("Do_SayDie")
         On Error GoTo Error_Renamed
-        Sprites(SpriteID).HitRule = 1S
+        Sprites(SpriteID).HitRule = R_Dies
         Sprites(SpriteID).Hit = True
         Exit Sub
 Error_Renamed:
@@ -412,7 +412,7 @@ Error_Renamed:
         Dim ColI As Short
         Dim RowI As Short
         Select Case ThisType.FirstDrawCode
-            Case 2S
+            Case Draw_SmallSolidBlob
                 If Gmatrix.Sprite_At(Row, Col) Is Nothing = False Then
                     HitSpriteID = Gmatrix.Sprite_At(Row, Col).SpriteID
                     ' A sprite's own cells are not counted as hits. HitSpriteID holds the first
@@ -457,8 +457,8 @@ Error_Renamed:
     Public Function Do_HitNotifyTest(ByVal Sprite1 As Short, ByVal Sprite2 As Short) As Boolean
         StackSub("Do_HitNotify " & Sprite1 & " v " & Sprite2)
 
-        If Sprites(Sprite1).Type = 1 AndAlso Sprites(Sprite2).Type = 9 Then Bug1 = True : D_MatYes()
-        If Sprites(Sprite2).Type = 1 AndAlso Sprites(Sprite1).Type = 9 Then Bug2 = True : D_MatYes()
+        If Sprites(Sprite1).Type = T_Subma AndAlso Sprites(Sprite2).Type = T_Bombs Then Bug1 = True : D_MatYes()
+        If Sprites(Sprite2).Type = T_Subma AndAlso Sprites(Sprite1).Type = T_Bombs Then Bug2 = True : D_MatYes()
         Do_HitNotifyTest = Do_HitNotify1(Sprite1, Sprite2)
         Do_HitNotify1(Sprite2, Sprite1)
         D_Mat()
@@ -468,7 +468,7 @@ Error_Renamed:
         Dim HitWhat As Short
         HitWhat = HitRules(Sprites(SpriteA).Group, Sprites(SpriteB).Group)
         ' Rule 3 means the groups ignore each other. A already hit keeps the higher of its rules.
-        If HitWhat = 3S Then Return False
+        If HitWhat = R_Igno Then Return False
         If Sprites(SpriteA).Hit Then
             If Sprites(SpriteA).HitRule < HitWhat Then
                 Sprites(SpriteA).HitRule = HitWhat
@@ -479,7 +479,7 @@ Error_Renamed:
         ' in its StampWhenHitGroup.
         If Sprites(SpriteA).StampActivated Then
             If Sprites(SpriteA).StampWhenHitGroup = Sprites(SpriteB).Group Then
-                Sprites(SpriteA).HitRule = 6S
+                Sprites(SpriteA).HitRule = R_Stamp
             End If
         Else
             Sprites(SpriteA).HitRule = HitWhat

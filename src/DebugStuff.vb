@@ -95,13 +95,13 @@ Module DebugStuff
             DebugStore(Title & " @" & Row & "," & Col & " : ID=" & ThisBlock.SpriteID & " block exists but Sprites empty")
         Else
             Select Case ThisSprite.Type
-                Case 1
+                Case T_Subma
                     MyType = "UFO1"
-                Case 4
+                Case T_Torps
                     MyType = "Shell"
-                Case 5
+                Case T_Deb1
                     MyType = "bang1"
-                Case 6
+                Case T_Deb2
                     MyType = "bang2"
             End Select
             DebugStore(Title & " @" & Row & "," & Col & " : ID=" & ThisBlock.SpriteID & ": Type=" & ThisSprite.Type & "(" & MyType & ")" _
@@ -128,7 +128,7 @@ Module DebugStuff
         For I As Short = 1 To SpritesMax
             If Sprites(I) IsNot Nothing Then
                 Select Case Sprites(I).Group
-                    Case 8, 9   'vert & horiz SubMarines fighting
+                    Case G_Rocks, G_ReArm   'rocks and the grill
                         'skip - these causes double print
                     Case Else
                         DebugStore("Sprite " & I & " = " & Sprites(I).DebugInfo_Get)

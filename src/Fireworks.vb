@@ -33,14 +33,14 @@ Module Fireworks
             ' Every fourth tick up to phase 16 launches a ring of eight sprites around the centre,
             ' using types 5 to 8 in turn.
             Case 0, 4, 8, 12, 16
-                Launch(-1, -1, 5)
-                Launch(-1, 0, 6)
-                Launch(-1, +1, 7)
-                Launch(+1, -1, 8)
-                Launch(+1, 0, 5)
-                Launch(+1, +1, 6)
-                Launch(0, -1, 7)
-                Launch(0, +1, 8)
+                Launch(-1, -1, T_Deb1)
+                Launch(-1, 0, T_Deb2)
+                Launch(-1, +1, T_Deb3)
+                Launch(+1, -1, T_Deb4)
+                Launch(+1, 0, T_Deb1)
+                Launch(+1, +1, T_Deb2)
+                Launch(0, -1, T_Deb3)
+                Launch(0, +1, T_Deb4)
                 FireBangs = True
             Case Else
                 For I As Short = 1 To SpritesMax

@@ -32,7 +32,7 @@ Public Sub Sub_Launch()
         DebugStuff.StackSub("Sub_Launch")
 
         ' One sub at a time, at most one launch per 1.0 tick interval.
-        If LiveGroups(1) >= 1 Then Exit Sub                  'one sub at time
+        If LiveGroups(G_Subma) >= 1 Then Exit Sub            'one sub at time
         If Ticking(TickSub, 1.0) Then Exit Sub
 
         ' sub location (either new position or restarting)
@@ -47,7 +47,7 @@ Public Sub Sub_Launch()
             Lives -= 1
         End If
 
-        Call Do_Sprite_New(1, Row, Col, 0, 0, False)
+        Call Do_Sprite_New(T_Subma, Row, Col, 0, 0, False)
         ' Do_Sprite_New sets SpriteID, so it must be read after the call.
         SubID = SpriteID                                    ' need to get AFTER do call
         Gmatrix.Sprite_Create(Row, Col)
@@ -104,7 +104,7 @@ Public Sub Sub_ImageUpdate(ByVal LevelInc As Short)
         ' after the call.
         SpriteID = SubID                                    ' ID, Row and col are packed into sprites
         ThisSprite = Sprites(SubID)                         '
-        ThisType = Types(1)                                 ' change to update sprite type image
+        ThisType = Types(T_Subma)                           ' change to update sprite type image
 
         Select Case AirLevel
 
@@ -173,10 +173,10 @@ Public Function Game_RowAboveMaxProcess() As Boolean
         ' Type 1 (the sub) surfacing refills the air. Type 4 is the vertical torpedo. Any other
         ' type falls through and returns False.
         Select Case ThisSprite.Type
-            Case 1
+            Case T_Subma
                 AirLevel = 0 : Sub_ImageUpdate(0)
                 Return True
-            Case 4
+            Case T_Torps
                 If Common.Level > 3 Then
                     ' auto refire torps when moved up top
                     ThisSprite.RowInc = -LevBombInc(Math.Min(Common.Level, UBound(LevBombInc))) : ThisSprite.RowFract = SeaLevel * 100
@@ -184,7 +184,7 @@ Public Function Game_RowAboveMaxProcess() As Boolean
                     Gmatrix.Sprite_Move(Row, Col, SeaLevel, Col) ' so reset will work
                     Return True
                 Else
-                    ThisSprite.HitRule = 1      ' rule not report
+                    ThisSprite.HitRule = R_Dies ' rule not report
                     Return False
                 End If
 
@@ -221,18 +221,18 @@ Public Sub Ship_Launch()
 
         ' try for middling ship
 
-        If Common.C_Chance(2, 3) AndAlso LiveTypes(3) < LevShipY(Math.Min(Common.Level, UBound(LevShipY))) Then Return CShort(3)
-        If LiveTypes(2) < LevShipR(Math.Min(Common.Level, UBound(LevShipR))) Then Return CShort(2)
+        If Common.C_Chance(2, 3) AndAlso LiveTypes(T_ShipY) < LevShipY(Math.Min(Common.Level, UBound(LevShipY))) Then Return T_ShipY
+        If LiveTypes(T_ShipR) < LevShipR(Math.Min(Common.Level, UBound(LevShipR))) Then Return T_ShipR
         Return Nothing
     End Function
     Private Sub Ship_Launch2()
 
         '  Here we have a max to accomadate addtl ship launches and a slower
         '  reurn time (since little demand)
-        If LiveTypes(10) > 1 Then Exit Sub                  'no > than 2 yachts
+        If LiveTypes(T_Yacht) > 1 Then Exit Sub             'no > than 2 yachts
         If Common.Ticking(TickYacht, 3.0) Then Exit Sub
         Col = LastCol    ' insurance launch (if too many rockets)
-        Call Do_Sprite_New(10, SeaLevel, Col, 0, LastDirection, False)
+        Call Do_Sprite_New(T_Yacht, SeaLevel, Col, 0, LastDirection, False)
         Gmatrix.Sprite_Create(SeaLevel, Col)
         Common.TickReSet(TickYacht)
 
@@ -253,15 +253,15 @@ Private Sub Torp_Launch()
             GotTorpH -= 1                                      ' one if gone
             If ThisSprite.ColIncPrev > 0 Then
                 ' target right
-                Call Do_TargetLaunch(17, SeaLevel, MatrixMaxC, SeaLevel, ThisSprite.Col + SubColTorpR)
+                Call Do_TargetLaunch(T_TorpH, SeaLevel, MatrixMaxC, SeaLevel, ThisSprite.Col + SubColTorpR)
             Else
                 ' target left
-                Call Do_TargetLaunch(17, SeaLevel, MatrixMinC, SeaLevel, ThisSprite.Col + SubColTorpL)
+                Call Do_TargetLaunch(T_TorpH, SeaLevel, MatrixMinC, SeaLevel, ThisSprite.Col + SubColTorpL)
             End If
         Else
             If GotTorpV = 0 Then Exit Sub                       ' none left
             GotTorpV -= 1                                       ' one is gone
-            Call Do_TargetLaunch(4, 999, ThisSprite.Col, ThisSprite.Row + 4, ThisSprite.Col)
+            Call Do_TargetLaunch(T_Torps, 999, ThisSprite.Col, ThisSprite.Row + 4, ThisSprite.Col)
 
         End If
 
@@ -274,10 +274,10 @@ Private Sub Torp_Launch()
         DebugStuff.StackSub("Grill_Make")
 
         ' Only one grill (group 9) at a time.
-        If LiveGroups(9) = 1 Then Exit Sub
+        If LiveGroups(G_ReArm) = 1 Then Exit Sub
         ' Grill spans rows RowGrill to MatrixMinR + 6 (6 rows) and columns ColGrill to MatrixMaxC
         ' - 2 (2 columns).
-        Init_Rocks1(18, 9, My.Resources.Grill, RowGrill, CShort(MatrixMinR + 6), ColGrill, CShort(MatrixMaxC - 2))
+        Init_Rocks1(T_ReArm, G_ReArm, My.Resources.Grill, RowGrill, CShort(MatrixMinR + 6), ColGrill, CShort(MatrixMaxC - 2))
         GrillID = SpriteID
 
 
@@ -302,12 +302,12 @@ Public Sub Init_RocksNgrill()
 
         ' bottom & sides
 
-        Init_Rocks1(12, 8, My.Resources.RocksBed, MatrixMinR, MatrixMinR, MatrixMinC, MatrixMaxC)
-        Init_Rocks1(13, 8, My.Resources.RocksL, CShort(MatrixMinR + 1), CShort(SeaLevel - 1), MatrixMinC, MatrixMinC)
-        Init_Rocks1(14, 8, My.Resources.RocksR, CShort(MatrixMinR + 1), CShort(SeaLevel - 1), MatrixMaxC, MatrixMaxC)
+        Init_Rocks1(T_Rocks1, G_Rocks, My.Resources.RocksBed, MatrixMinR, MatrixMinR, MatrixMinC, MatrixMaxC)
+        Init_Rocks1(T_Rocks2, G_Rocks, My.Resources.RocksL, CShort(MatrixMinR + 1), CShort(SeaLevel - 1), MatrixMinC, MatrixMinC)
+        Init_Rocks1(T_Rocks3, G_Rocks, My.Resources.RocksR, CShort(MatrixMinR + 1), CShort(SeaLevel - 1), MatrixMaxC, MatrixMaxC)
 
         ' cave top
-        Init_Rocks1(15, 8, My.Resources.CaveRoof, CShort(MatrixMinR + 7), CShort(MatrixMinR + 7), CShort(MatrixMaxC - 11), CShort(MatrixMaxC - 1))
+        Init_Rocks1(T_Rocks4, G_Rocks, My.Resources.CaveRoof, CShort(MatrixMinR + 7), CShort(MatrixMinR + 7), CShort(MatrixMaxC - 11), CShort(MatrixMaxC - 1))
 
         ' grill & sub
 

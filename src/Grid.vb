@@ -50,7 +50,7 @@ Public Class Grid
 
         Select Case ThisType.FirstDrawCode
 
-            Case 2
+            Case Draw_SmallSolidBlob
                 If Me.BlockExists(Row, Col) Then
                     DrawZap(Row, Col)
                     Me.matrix(Row, Col) = Nothing
@@ -126,7 +126,7 @@ Public Class Grid
 
         Select Case ThisType.FirstDrawCode
 
-            Case 2 ' nuke
+            Case Draw_SmallSolidBlob ' nuke
                 If Do_InDrawArea(Row, Col) = True Then
                     Me.matrix(Row, Col) = New Block(SpriteID)
                 End If
@@ -140,7 +140,7 @@ Public Class Grid
                         For ARow As Short = 0 To LayerRowHeight - 1
                             If Do_InDrawArea(RowAdj + ARow, ColAdj + ACol) Then
 
-                                If LayerDrawCode = 6 Then
+                                If LayerDrawCode = Draw_Hole Then
                                     ' zap blocks that need to be zapped, not added!!
                                     If Me.matrix(RowAdj + ARow, ColAdj + ACol) Is Nothing = False Then
                                         Me.matrix(RowAdj + ARow, ColAdj + ACol) = Nothing

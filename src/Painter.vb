@@ -133,7 +133,7 @@ Module Painter
 
          Select Case Rules.LayerDrawCode
 
-            Case 1      'Ellipse gradient
+            Case Draw_GradientEllipse      'Ellipse gradient
 
                Dim Pointstart As Point
                Dim Pointfin As Point
@@ -152,13 +152,13 @@ Module Painter
                Rules.PanGame.CreateGraphics().FillEllipse(linearGrBrush, New Rectangle(PointBL, New Size(Width, Height)))
 
 
-            Case 3      '3 Ellipse solid
+            Case Draw_SolidBlob      '3 Ellipse solid
                Dim SolidBrush05 As SolidBrush
 
                SolidBrush05 = New SolidBrush(PaintColor)
                Rules.PanGame.CreateGraphics().FillEllipse(SolidBrush05, New Rectangle(PointBL, New Size(Width, Height)))
 
-            Case 2      'Ellipse smaller
+            Case Draw_SmallSolidBlob      'Ellipse smaller
                Dim SolidBrush02 As SolidBrush
                SolidBrush02 = New SolidBrush(PaintColor)
 
@@ -168,7 +168,7 @@ Module Painter
                ' This leaves the whole sub, so layers after a code 2 layer are not drawn.
                Exit Sub
 
-            Case 4
+            Case Draw_SolidRectangle
                Rectangle(RowAdj, ColAdj, CShort(RowAdj + Rules.LayerRowHeight), _
                CShort(ColAdj + Rules.LayerColWidth), PaintColor)
          End Select

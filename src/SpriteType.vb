@@ -152,16 +152,16 @@ Public Class SpriteType
 
     Public ReadOnly Property FirstColor() As Short
         Get
-            Return Me.Layersval(0, 1)
+            Return Me.Layersval(0, K_PicC)
         End Get
     End Property
 
     Public Property FirstDrawCode() As Short
         Get
-            Return CType(Me.Layersval(0, 0), Short)
+            Return Me.Layersval(0, K_PicD)
         End Get
         Set(ByVal Value As Short)
-            Me.Layersval(0, 0) = Value
+            Me.Layersval(0, K_PicD) = Value
         End Set
     End Property
 
@@ -193,12 +193,12 @@ Public Class SpriteType
         Me.LeftIval = LeftP
         Me.RightIval = RightP
         Me.PaintImageVal = True
-        Me.Layersval(0, 0) = 5
-        Me.Layersval(0, 1) = 0
-        Me.Layersval(0, 2) = Me.ColWidthVal
-        Me.Layersval(0, 3) = Me.RowHeightVal
-        Me.Layersval(0, 4) = 0
-        Me.Layersval(0, 5) = 0
+        Me.Layersval(0, K_PicD) = Draw_Image
+        Me.Layersval(0, K_PicC) = 0
+        Me.Layersval(0, K_PicW) = Me.ColWidthVal
+        Me.Layersval(0, K_PicH) = Me.RowHeightVal
+        Me.Layersval(0, K_PicRO) = 0
+        Me.Layersval(0, K_PicCO) = 0
     End Sub
 
     Public Sub ImagesUpdate(ByVal LeftP As Image, ByVal RightP As Image)
@@ -224,11 +224,11 @@ Public Class SpriteType
     End Sub
 
     Public Sub Layer_Get(ByVal LayerNo As Short)
-        Rules.LayerDrawCode = Me.Layersval(LayerNo, 0)
-        Rules.LayerColorCode = Me.Layersval(LayerNo, 1)
-        Rules.LayerColWidth = Me.Layersval(LayerNo, 2)
-        Rules.LayerRowHeight = Me.Layersval(LayerNo, 3)
-        Rules.LayerRowOffset = Me.Layersval(LayerNo, 4)
-        Rules.LayerColOffset = Me.Layersval(LayerNo, 5)
+        Rules.LayerDrawCode = Me.Layersval(LayerNo, K_PicD)
+        Rules.LayerColorCode = Me.Layersval(LayerNo, K_PicC)
+        Rules.LayerColWidth = Me.Layersval(LayerNo, K_PicW)
+        Rules.LayerRowHeight = Me.Layersval(LayerNo, K_PicH)
+        Rules.LayerRowOffset = Me.Layersval(LayerNo, K_PicRO)
+        Rules.LayerColOffset = Me.Layersval(LayerNo, K_PicCO)
     End Sub
 End Class
