@@ -16,27 +16,27 @@ Module TrophyStuff
         StackSub("Trophy_GetList")
         If Not TrophyListGot Then Trophy_Load()
         Trophy_GetList = ""
-        For A13 As Short = 0 To NoOfGames
-            If TrophyList(A13) = TrophyDummy OrElse InStr(TrophyList(A13), ",") = 0 Then Continue For
-            Trophy_Split(A13)
+        For Entry As Short = 0 To NoOfGames
+            If TrophyList(Entry) = TrophyDummy OrElse InStr(TrophyList(Entry), ",") = 0 Then Continue For
+            Trophy_Split(Entry)
             Trophy_GetList &= TrophyPlayer & "  " & Format(TrophyScore, "#,##0") & "  level " & TrophyLevel & "  " & TrophyDate & vbCrLf
-        Next A13
+        Next Entry
     End Function
     Private Sub Trophy_Load()
         User.UserListGet()
         NoOfGames = 0
         ReDim TrophyList(NoOfGames)
         TrophyList(NoOfGames) = TrophyDummy                             'Dummy at the end
-        For A16 As Short = 0 To NumberOfUsers - 1
-            ThisUserName = NameList(A16)
+        For UserNo As Short = 0 To NumberOfUsers - 1
+            ThisUserName = NameList(UserNo)
             Dim No As Short
             No = C_INIgetSK(ThisUserName, "Last", "0")
-            For A17 As Short = 1 To No
+            For GameNo As Short = 1 To No
                 NoOfGames += 1
                 ReDim Preserve TrophyList(NoOfGames)
-                TrophyList(NoOfGames) = C_INIgetSK(ThisUserName, A17, "¬")
-            Next A17
-        Next A16
+                TrophyList(NoOfGames) = C_INIgetSK(ThisUserName, GameNo, "¬")
+            Next GameNo
+        Next UserNo
         Array.Sort(TrophyList)
         Array.Reverse(TrophyList)
         TrophyListGot = True
@@ -44,19 +44,19 @@ Module TrophyStuff
     Public Function Trophy_GetRank() As String
         If Userscore = 0 Then Return ""
         If Not TrophyListGot Then Trophy_Load()
-        For A14 As Short = 0 To NoOfGames
-            Trophy_Split(A14)                       'Get the items in the list into variables
-            If Userscore >= TrophyScore Then Return "You are ranked number" & Str(A14 + 1)
-        Next A14
+        For Place As Short = 0 To NoOfGames
+            Trophy_Split(Place)                     'Get the items in the list into variables
+            If Userscore >= TrophyScore Then Return "You are ranked number" & Str(Place + 1)
+        Next Place
         Return ""
     End Function
     Public Sub Trophy_Split(ByVal N As Short)
-        Dim A15 As String()
-        A15 = Split(TrophyList(N), ",")
-        TrophyScore = CType(Val(A15(0)), Long)
-        TrophyPlayer = A15(1)
-        TrophyLevel = CType(Val(A15(2)), Long)
-        TrophyDate = A15(3)
+        Dim Fields As String()
+        Fields = Split(TrophyList(N), ",")
+        TrophyScore = Val(Fields(0))
+        TrophyPlayer = Fields(1)
+        TrophyLevel = Val(Fields(2))
+        TrophyDate = Fields(3)
     End Sub
     Public Sub GameScorePut()                       'Put the game result into the ini file for this player
         Dim Last As Short

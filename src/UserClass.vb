@@ -86,17 +86,15 @@ Public Class UserClass
     End Sub
     Private Sub PutPass(ByVal User As String, ByVal Passwd As String)        'Set the password
         If User = Nobody Then Exit Sub                'Can't set password for Nobody
-        Dim A16 As String
-        A16 = Me.Crypt(Passwd)
-        C_INIputSK(User, "Dat", A16)                  'Encrypt and put in file
+        C_INIputSK(User, "Dat", Me.Crypt(Passwd))     'Encrypt and put in file
     End Sub
     Private Function Crypt(ByVal User As Object) As String      'Really stupid security
         Dim In1, Out1 As String
         Out1 = ""
-        For A17 As Short = 1 To CType(Len(User), Short)
-            In1 = Mid(CStr(User), A17, 1)
+        For CharNo As Short = 1 To CType(Len(User), Short)
+            In1 = Mid(CStr(User), CharNo, 1)
             Out1 = Out1 & Chr(255 - Asc(In1))
-        Next A17
+        Next CharNo
         Crypt = Out1
     End Function
     Private Sub MsgInfo(ByVal Mess As String)                               'Put up a message
@@ -123,9 +121,9 @@ Public Class UserClass
     Public Sub UserRemove()
         Dim List As String
         List = ""
-        For A18 As Short = 0 To NumberOfUsers - 1
-            If NameList(A18) <> UserName Then List = List & NameList(A18) & ":"
-        Next A18
+        For UserNo As Short = 0 To NumberOfUsers - 1
+            If NameList(UserNo) <> UserName Then List = List & NameList(UserNo) & ":"
+        Next UserNo
         C_INIputSK("Users", "List", List)
         Me.UserInfoZap()
     End Sub
