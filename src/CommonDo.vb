@@ -11,7 +11,7 @@ Module CommonDo
 
     Public Sub Do_TargetLaunch(ByVal Type As Short, ByVal TargetRow As Short, ByVal TargetCol As Short, ByVal LaunchRow As Short, ByVal LaunchCol As Short)
         StackSub("Do_TargetLaunch")
-        On Error GoTo Error_Renamed
+        On Error GoTo ErrorHandler
         ' Stops a fourth shot of this type while three are live.
         If LiveTypes(Type) > 2 Then Exit Sub
         Com_Sound(K_Soundshoot)
@@ -49,13 +49,13 @@ Module CommonDo
         ' Each shot costs one point.
         User_ScoreAdd(-1)
         Exit Sub
-Error_Renamed:
+ErrorHandler:
         DebugCrash()
     End Sub
 
     Public Sub Do_BangLaunch(ByVal R As Short, ByVal C As Short)
         StackSub("Do_BangLaunch")
-        On Error GoTo Error_Renamed
+        On Error GoTo ErrorHandler
         ' Debris starts one cell outside the sprite's footprint, which spans R..LastRow and
         ' C..LastCol.
         Dim LastRow As Short = CShort((R + ThisType.RowHeight) - 1)
@@ -85,7 +85,7 @@ Error_Renamed:
                 Do_BangLaunch1(CShort(R - 1), CShort(LastCol - 0), -1, 0)
         End Select
         Exit Sub
-Error_Renamed:
+ErrorHandler:
         DebugCrash()
     End Sub
 
@@ -103,7 +103,7 @@ Error_Renamed:
 
     Public Sub Do_BombLaunch()
         StackSub("Do_BombLaunch")
-        On Error GoTo Error_Renamed
+        On Error GoTo ErrorHandler
         If ThisSprite.LiveBombs >= ThisType.MaxBombs Then Exit Sub
         If LiveGroups(G_Bombs) >= LevBombs(Math.Min(Level, UBound(LevBombs))) Then Exit Sub
         If Ticking(TickBomb, 0.5F) Then Exit Sub
@@ -125,24 +125,24 @@ Error_Renamed:
         Gmatrix.Sprite_Create(Row, Col)
         TickReSet(TickBomb)
         Exit Sub
-Error_Renamed:
+ErrorHandler:
         DebugCrash()
     End Sub
 
     Public Sub Do_StampIt()
         'stamp the sprite onto the grid and release it
         StackSub("Do_StampIt")
-        On Error GoTo Error_Renamed
+        On Error GoTo ErrorHandler
         Gmatrix.Sprite_Unpaint(Row, Col)
         Painter.Sprite(Row, Col)
         Do_IDrelease()
         Exit Sub
-Error_Renamed:
+ErrorHandler:
         DebugCrash()
     End Sub
     Public Sub Do_StampActivate()
         StackSub("Do_StampActivate")
-        On Error GoTo Error_Renamed
+        On Error GoTo ErrorHandler
         ' ThisSprite must already be the sprite in SpriteID, since its type is read before the
         ' reassignment.
         If Types(ThisSprite.Type).StampWhenHitGroup = 0 Then Stop
@@ -156,7 +156,7 @@ Error_Renamed:
         ThisSprite.ColInc = 0S
         ThisSprite.StampActivated = True
         Exit Sub
-Error_Renamed:
+ErrorHandler:
         DebugCrash()
     End Sub
 
@@ -164,7 +164,7 @@ Error_Renamed:
     Public Sub Do_Bounce(ByVal Row As Short, ByVal Col As Short)
         StackSub("Do_Bounce")
         ' move a sprite by inverting the increments. used by trigonic_form
-        On Error GoTo Error_Renamed
+        On Error GoTo ErrorHandler
         ThisSprite.Hit = False
 
         'change the sprites inb course
@@ -188,14 +188,14 @@ Error_Renamed:
             Gmatrix.Sprite_Move(Row, Col, RowNew, ColNew)
         End If
         Exit Sub
-Error_Renamed:
+ErrorHandler:
         DebugCrash()
     End Sub
 
     Public Sub Do_Move(ByVal Row As Short, ByVal Col As Short)
         StackSub("Do_Move")
         ' The main sprite mover. bounces if hits edge of grid
-        On Error GoTo Error_Renamed
+        On Error GoTo ErrorHandler
         ' Stationary sprites skip the move and their move count.
         If ThisSprite.RowInc = 0S And ThisSprite.ColInc = 0S Then Exit Sub
 
@@ -250,13 +250,13 @@ Error_Renamed:
         Gmatrix.Sprite_Move(Row, Col, RowNew, ColNew)
         Game_PostMove()
         Exit Sub
-Error_Renamed:
+ErrorHandler:
         DebugCrash()
     End Sub
 
     Public Sub Do_Sprite_New(ByVal TypeV As Short, ByVal RowV As Short, ByVal ColV As Short, ByVal RowIncV As Short, ByVal ColIncV As Short, Optional ByVal UseFractV As Boolean = False)
         StackSub("Do_Sprite_New")
-        On Error GoTo Error_Renamed
+        On Error GoTo ErrorHandler
         Do_IDassign()
         Type = TypeV
         Sprites(SpriteID) = New Sprite(SpriteID, TypeV, RowV, ColV, RowIncV, ColIncV, UseFractV)
@@ -264,13 +264,13 @@ Error_Renamed:
         ' Must follow the assignment above, because Do_Counts reads Group and Type from the slot.
         Do_Counts(1)
         Exit Sub
-Error_Renamed:
+ErrorHandler:
         DebugCrash()
     End Sub
 
     Public Sub Do_Sprite_UnPaintKill()
         StackSub("Do_Sprite_UnPaintKill")
-        On Error GoTo Error_Renamed
+        On Error GoTo ErrorHandler
         ' Uses the module-level Row and Col, which the caller must set to this sprite's position.
         ' Origin 0 means the sprite has no launcher.
         Origin = ThisSprite.Origin
@@ -281,22 +281,22 @@ Error_Renamed:
         Do_IDrelease()
 
         Exit Sub
-Error_Renamed:
+ErrorHandler:
         DebugCrash()
     End Sub
 
     Public Sub Do_SayDie()
         StackSub("Do_SayDie")
-        On Error GoTo Error_Renamed
+        On Error GoTo ErrorHandler
         Sprites(SpriteID).HitRule = R_Dies
         Sprites(SpriteID).Hit = True
         Exit Sub
-Error_Renamed:
+ErrorHandler:
         DebugCrash()
     End Sub
     Public Sub Do_ClearGridAndSprites()
         StackSub("Do_ClearGridAndSprites")
-        On Error GoTo Error_Renamed
+        On Error GoTo ErrorHandler
         Dim a As Short
         Dim b As Integer
         For a = 1S To SpritesMax
@@ -317,7 +317,7 @@ Error_Renamed:
         Next b
         Gmatrix.KillAll()
         Exit Sub
-Error_Renamed:
+ErrorHandler:
         DebugCrash()
     End Sub
 
@@ -364,7 +364,7 @@ Error_Renamed:
 
     Public Sub Do_IDassign()
         StackSub("Do_IDassign")
-        On Error GoTo Error_Renamed
+        On Error GoTo ErrorHandler
         Dim a As Short
         ' Takes the lowest free slot from 1 up. Slot 0 is never used, so SpriteID 0 means no
         ' sprite. When every slot is taken, the loop falls through into DebugCrash.
@@ -374,20 +374,20 @@ Error_Renamed:
                 Exit Sub
             End If
         Next a
-Error_Renamed:
+ErrorHandler:
         DebugCrash()
     End Sub
 
     Public Sub Do_IDrelease()
         StackSub("Do_IDassign")
-        On Error GoTo Error_Renamed
+        On Error GoTo ErrorHandler
         ' Must run before the slot is cleared, because Do_Counts reads the sprite from it.
         Do_Counts(-1S)
         Sprites(SpriteID) = Nothing
         If SubID = SpriteID Then SubID = 0
         SpriteID = 0S
         Exit Sub
-Error_Renamed:
+ErrorHandler:
         DebugCrash()
     End Sub
 
@@ -405,7 +405,7 @@ Error_Renamed:
         StackSub("Do_HitaSprite")
         'Check whether pixe l 0,0 of the sprite has hit a sprite 
         'irrelevant of wqhether pixel is tranparent.
-        On Error GoTo Error_Renamed
+        On Error GoTo ErrorHandler
         Dim StartCol As Short
         Dim LayerI As Short
         Dim StartRow As Short
@@ -440,17 +440,17 @@ Error_Renamed:
                 Next LayerI
         End Select
         Return False
-Error_Renamed:
+ErrorHandler:
         DebugCrash()
     End Function    'Check whether sprite hitsa sprite returns true
 
     Public Function Do_HitNotify(ByVal Sprite1 As Short, ByVal Sprite2 As Short) As Boolean
         StackSub("Do_HitNotify " & Sprite1 & " v " & Sprite2)
-        On Error GoTo Error_Renamed
+        On Error GoTo ErrorHandler
         ' B is told about A first; only A's outcome is returned.
         Do_HitNotify1(Sprite2, Sprite1)
         Return Do_HitNotify1(Sprite1, Sprite2)
-Error_Renamed:
+ErrorHandler:
         DebugCrash()
     End Function
 
@@ -493,10 +493,7 @@ Error_Renamed:
     End Sub
 
     Public Sub Do_GameRemove()
-        Dim Key As String = UserName & " Game"
-        Dim Value As String = "¬"
-        Dim Default1 As String = "¬"
-        C_INIputSK(Key, Value, Default1)
+        C_INIputSK(UserName & " Game", "¬", "¬")
     End Sub
 
 
