@@ -58,31 +58,31 @@ ErrorHandler:
         On Error GoTo ErrorHandler
         ' Debris starts one cell outside the sprite's footprint, which spans R..LastRow and
         ' C..LastCol.
-        Dim LastRow As Short = CShort((R + ThisType.RowHeight) - 1)
-        Dim LastCol As Short = CShort((C + ThisType.ColWidth) - 1)
+        Dim LastRow As Short = R + ThisType.RowHeight - 1
+        Dim LastCol As Short = C + ThisType.ColWidth - 1
         ' Select Case reads HitRule once. Each debris launch replaces ThisSprite and SpriteID, so
         ' after this returns they point at the last debris, not at the exploding sprite.
         Select Case ThisSprite.HitRule
             Case R_Deb2
-                Do_BangLaunch1(CShort(LastRow + 1), CShort(LastCol + 1), 1, 1)
-                Do_BangLaunch1(CShort(R - 1), CShort(LastCol + 1), -1, 1)
-                Do_BangLaunch1(CShort(LastRow + 1), CShort(C - 1), 1, -1)
-                Do_BangLaunch1(CShort(R - 1), CShort(C - 1), -1, -1)
+                Do_BangLaunch1(LastRow + 1, LastCol + 1, 1, 1)
+                Do_BangLaunch1(R - 1, LastCol + 1, -1, 1)
+                Do_BangLaunch1(LastRow + 1, C - 1, 1, -1)
+                Do_BangLaunch1(R - 1, C - 1, -1, -1)
             Case R_Deb3
-                Do_BangLaunch1(CShort(LastRow + 1), CShort(LastCol + 1), 1, 1)
-                Do_BangLaunch1(CShort(R - 1), CShort(LastCol + 1), -1, 1)
-                Do_BangLaunch1(CShort(LastRow + 1), CShort(C - 1), 1, -1)
-                Do_BangLaunch1(CShort(R - 0), CShort(C - 1), 0, -1)
-                Do_BangLaunch1(CShort(R - 1), CShort(C - 1), -1, -1)
+                Do_BangLaunch1(LastRow + 1, LastCol + 1, 1, 1)
+                Do_BangLaunch1(R - 1, LastCol + 1, -1, 1)
+                Do_BangLaunch1(LastRow + 1, C - 1, 1, -1)
+                Do_BangLaunch1(R, C - 1, 0, -1)
+                Do_BangLaunch1(R - 1, C - 1, -1, -1)
             Case R_Deb4
-                Do_BangLaunch1(CShort(LastRow + 1), CShort(LastCol + 1), 1, 1)
-                Do_BangLaunch1(CShort(R - 0), CShort(LastCol + 1), 0, 1)
-                Do_BangLaunch1(CShort(R - 1), CShort(LastCol + 1), -1, 1)
-                Do_BangLaunch1(CShort(LastRow + 1), CShort(C - 1), 1, -1)
-                Do_BangLaunch1(CShort(R - 0), CShort(C - 1), 0, -1)
-                Do_BangLaunch1(CShort(R - 1), CShort(C - 1), -1, -1)
-                Do_BangLaunch1(CShort(LastRow + 1), CShort(C - 0), 1, 0)
-                Do_BangLaunch1(CShort(R - 1), CShort(LastCol - 0), -1, 0)
+                Do_BangLaunch1(LastRow + 1, LastCol + 1, 1, 1)
+                Do_BangLaunch1(R, LastCol + 1, 0, 1)
+                Do_BangLaunch1(R - 1, LastCol + 1, -1, 1)
+                Do_BangLaunch1(LastRow + 1, C - 1, 1, -1)
+                Do_BangLaunch1(R, C - 1, 0, -1)
+                Do_BangLaunch1(R - 1, C - 1, -1, -1)
+                Do_BangLaunch1(LastRow + 1, C, 1, 0)
+                Do_BangLaunch1(R - 1, LastCol, -1, 0)
         End Select
         Exit Sub
 ErrorHandler:
@@ -108,7 +108,7 @@ ErrorHandler:
         If LiveGroups(G_Bombs) >= LevBombs(Math.Min(Level, UBound(LevBombs))) Then Exit Sub
         If Ticking(TickBomb, 0.5F) Then Exit Sub
         If C_Chance(1, 3) Then Exit Sub
-        Row = CShort(SeaLevel - 2)
+        Row = SeaLevel - 2
         Col = ThisSprite.Col + 2S
         ' This exit comes before the LiveBombs increment, so a refused bomb leaves the count
         ' unchanged.
@@ -120,7 +120,7 @@ ErrorHandler:
         ' The ID must be captured before Do_Sprite_New, because that call replaces SpriteID and
         ' ThisSprite with the new bomb.
         Origin = SpriteID
-        Do_Sprite_New(T_Bombs, Row, Col, CShort(-LevBombInc(Math.Min(Level, UBound(LevBombInc)))), 0S, True)
+        Do_Sprite_New(T_Bombs, Row, Col, -LevBombInc(Math.Min(Level, UBound(LevBombInc))), 0S, True)
         ThisSprite.Origin = Origin
         Gmatrix.Sprite_Create(Row, Col)
         TickReSet(TickBomb)
@@ -170,16 +170,16 @@ ErrorHandler:
         'change the sprites inb course
         RowInc = ThisSprite.RowInc
         ColInc = ThisSprite.ColInc
-        RowInc = CShort(CInt(0) - RowInc)
-        ColInc = CShort(CInt(0) - ColInc)
+        RowInc = -RowInc
+        ColInc = -ColInc
         If ThisSprite.UseFract Then
             ThisSprite.RowFract += RowInc
             RowNew = CInt(ThisSprite.RowFract / 100)
             ThisSprite.ColFract += ColInc
             ColNew = CInt(ThisSprite.ColFract / 100)
         Else
-            RowNew = CShort(CInt(Row) + CInt(RowInc))
-            ColNew = CShort(CInt(Col) + CInt(ColInc))
+            RowNew = Row + RowInc
+            ColNew = Col + ColInc
         End If
         ThisSprite.RowInc = RowInc
         ThisSprite.ColInc = ColInc
@@ -217,8 +217,8 @@ ErrorHandler:
             ThisSprite.ColFract = ThisSprite.ColFract + ThisSprite.ColInc
             ColNew = CInt(ThisSprite.ColFract / 100)
         Else
-            RowNew = CShort(Row + CInt(ThisSprite.RowInc))
-            ColNew = CShort(Col + CInt(ThisSprite.ColInc))
+            RowNew = Row + ThisSprite.RowInc
+            ColNew = Col + ThisSprite.ColInc
         End If
 
         Select Case RowNew
@@ -231,12 +231,12 @@ ErrorHandler:
 
                 ' In fractional mode the reversed increment cancels the step just added, so the
                 ' sprite stays put this move. In whole-cell mode it steps the other way from Row.
-                ThisSprite.RowInc = CShort(CInt(0) - ThisSprite.RowInc)
+                ThisSprite.RowInc = -ThisSprite.RowInc
                 If ThisSprite.UseFract Then
                     ThisSprite.RowFract = ThisSprite.RowFract + ThisSprite.RowInc
                     RowNew = CInt(ThisSprite.RowFract / 100)
                 Else
-                    RowNew = CShort(Row + CInt(ThisSprite.RowInc))
+                    RowNew = Row + ThisSprite.RowInc
                 End If
             ' Fires once the sprite's last row reaches MaxRow: with MaxRow 50 and RowHeight 3 this
             ' is any RowNew of 48 or more.
@@ -422,15 +422,15 @@ ErrorHandler:
                     End If
                 End If
             Case Else
-                For LayerI = 0S To CShort(ThisType.NoOfLayers - 1S)
+                For LayerI = 0S To ThisType.NoOfLayers - 1S
                     ' Layer_Get sets the layer offset and size values read below.
                     ThisType.Layer_Get(LayerI)
-                    StartCol = CShort(CInt(Col) + CInt(LayerColOffset))
-                    StartRow = CShort(CInt(Row) + CInt(LayerRowOffset))
-                    For ColI = 0S To CShort(LayerColWidth - 1S)
-                        For RowI = 0S To CShort(LayerRowHeight - 1S)
-                            If Gmatrix.Sprite_At(CShort(CInt(StartRow) + CInt(RowI)), CShort(CInt(StartCol) + CInt(ColI))) Is Nothing = False Then
-                                HitSpriteID = Gmatrix.Sprite_At(CShort(CInt(StartRow) + CInt(RowI)), CShort(CInt(StartCol) + CInt(ColI))).SpriteID
+                    StartCol = Col + LayerColOffset
+                    StartRow = Row + LayerRowOffset
+                    For ColI = 0S To LayerColWidth - 1S
+                        For RowI = 0S To LayerRowHeight - 1S
+                            If Gmatrix.Sprite_At(StartRow + RowI, StartCol + ColI) Is Nothing = False Then
+                                HitSpriteID = Gmatrix.Sprite_At(StartRow + RowI, StartCol + ColI).SpriteID
                                 If HitSpriteID <> SpriteID Then
                                     Return True
                                 End If
@@ -506,7 +506,7 @@ ErrorHandler:
         ' cant use the Prior(num) term - has to be reversed
         Dim a As Short
         ' Index 0 is never matched. An unknown colour returns 0.
-        For a = 1S To CShort(Colors.Length - 1)
+        For a = 1S To Colors.Length - 1
             If Colors(a) = Dcolor Then Return a
         Next a
     End Function
@@ -514,13 +514,13 @@ ErrorHandler:
         Dim pointNew As Point = PointTranslator.TranslateToTL(point)
         ' Integer division: with BlockSize 20, X 45 gives column 2. The result goes to
         ' module-level Row and Col.
-        Col = CShort(pointNew.X \ BlockSize)
-        Row = CShort(pointNew.Y \ BlockSize)
+        Col = pointNew.X \ BlockSize
+        Row = pointNew.Y \ BlockSize
     End Sub
     Public Sub Do_GetBlockLocation(ByVal point As Point, ByRef BlockRow As Short, ByRef BlockCol As Short)
         Dim pointNew As Point = PointTranslator.TranslateToTL(point)
-        BlockCol = CShort(pointNew.X \ Rules.BlockSize)
-        BlockRow = CShort(pointNew.Y \ Rules.BlockSize)
+        BlockCol = pointNew.X \ Rules.BlockSize
+        BlockRow = pointNew.Y \ Rules.BlockSize
     End Sub
 
 End Module
