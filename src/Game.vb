@@ -201,7 +201,7 @@ Public Sub Ship_Launch()
         If Type = 0 Then Call Ship_Launch2() : Exit Sub ' none of the above
         Row = SeaLevel                                      'initial values
 
-        Select Case Common.C_Random(CShort(1), CShort(2))
+        Select Case Common.C_Random(1, 2)
             Case 1
                 Col = MatrixMaxC - 1 : RowInc = 0 : ColInc = -1 ' going backwards
             Case 2
@@ -277,7 +277,7 @@ Private Sub Torp_Launch()
         If LiveGroups(G_ReArm) = 1 Then Exit Sub
         ' Grill spans rows RowGrill to MatrixMinR + 6 (6 rows) and columns ColGrill to MatrixMaxC
         ' - 2 (2 columns).
-        Init_Rocks1(T_ReArm, G_ReArm, My.Resources.Grill, RowGrill, CShort(MatrixMinR + 6), ColGrill, CShort(MatrixMaxC - 2))
+        Init_Rocks1(T_ReArm, G_ReArm, My.Resources.Grill, RowGrill, MatrixMinR + 6, ColGrill, MatrixMaxC - 2)
         GrillID = SpriteID
 
 
@@ -303,34 +303,34 @@ Public Sub Init_RocksNgrill()
         ' bottom & sides
 
         Init_Rocks1(T_Rocks1, G_Rocks, My.Resources.RocksBed, MatrixMinR, MatrixMinR, MatrixMinC, MatrixMaxC)
-        Init_Rocks1(T_Rocks2, G_Rocks, My.Resources.RocksL, CShort(MatrixMinR + 1), CShort(SeaLevel - 1), MatrixMinC, MatrixMinC)
-        Init_Rocks1(T_Rocks3, G_Rocks, My.Resources.RocksR, CShort(MatrixMinR + 1), CShort(SeaLevel - 1), MatrixMaxC, MatrixMaxC)
+        Init_Rocks1(T_Rocks2, G_Rocks, My.Resources.RocksL, MatrixMinR + 1, SeaLevel - 1, MatrixMinC, MatrixMinC)
+        Init_Rocks1(T_Rocks3, G_Rocks, My.Resources.RocksR, MatrixMinR + 1, SeaLevel - 1, MatrixMaxC, MatrixMaxC)
 
         ' cave top
-        Init_Rocks1(T_Rocks4, G_Rocks, My.Resources.CaveRoof, CShort(MatrixMinR + 7), CShort(MatrixMinR + 7), CShort(MatrixMaxC - 11), CShort(MatrixMaxC - 1))
+        Init_Rocks1(T_Rocks4, G_Rocks, My.Resources.CaveRoof, MatrixMinR + 7, MatrixMinR + 7, MatrixMaxC - 11, MatrixMaxC - 1)
 
         ' grill & sub
 
-        RowGrill = CShort(MatrixMinR + 1)
-        ColGrill = CShort(MatrixMaxC - 3)
-        RowCave = CShort(MatrixMinR + 2)
-        ColCave = CShort(ColGrill - SubWidth)
+        RowGrill = MatrixMinR + 1
+        ColGrill = MatrixMaxC - 3
+        RowCave = MatrixMinR + 2
+        ColCave = ColGrill - SubWidth
         Grill_Make()
 
     End Sub
     Private Sub Init_Rocks1(ByVal Type As Short, ByVal Group As Short, ByVal ImageF As System.Drawing.Image, ByVal Row As Short, ByVal RowF As Short, ByVal Col As Short, ByVal ColF As Short)
 
-        Dim Wide, [Long] As Short
+        Dim Wide, High As Short
 
         ' Both ends are inclusive: the cave roof from MatrixMaxC - 11 to MatrixMaxC - 1 is 11
         ' wide.
-        Wide = CShort(ColF - Col + 1)
-        [Long] = CShort(RowF - Row + 1)
+        Wide = ColF - Col + 1
+        High = RowF - Row + 1
 
         ' A type is built only once. Later calls with the same Type keep its first image and size.
         If Types(Type) Is Nothing Then
             Types(Type) = New SpriteType(Type, Group, 0, 0, 0, 99, 0)
-            Types(Type).LayersMisc_Put(1, Wide, [Long])
+            Types(Type).LayersMisc_Put(1, Wide, High)
             Types(Type).ImagesPut(ImageF, ImageF)
         End If
 
@@ -438,7 +438,7 @@ Public Sub GameRun()
 Public Sub GameShowStatus()
     ' new level?
 
-    Level = CShort(Int(Userscore / 500) + 1)
+    Level = Int(Userscore / 500) + 1
     If Level = 0 Then Level = 1
 
     ' A jump of several levels at once still adds only one life. The first pass (PrevLevel 0) also

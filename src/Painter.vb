@@ -18,9 +18,8 @@ Module Painter
       Dim PointBL As Point
       Dim Point As Point
 
-      Height = CShort((Rules.SeaLevel) * Rules.BlockSize)
-      Width = CShort(((Rules.MatrixMaxC - Rules.MatrixMinC) + 1) * Rules.BlockSize)
-      Height = CShort(((Rules.MatrixMaxR - Rules.SeaLevel) + 1) * Rules.BlockSize)
+      Width = ((Rules.MatrixMaxC - Rules.MatrixMinC) + 1) * Rules.BlockSize
+      Height = ((Rules.MatrixMaxR - Rules.SeaLevel) + 1) * Rules.BlockSize
 
       Point = New Point(Rules.MatrixMinC * Rules.BlockSize, Rules.SeaLevel * Rules.BlockSize)
       PointBL = PointTranslator.TranslateToBL(Point)
@@ -39,13 +38,13 @@ Module Painter
       Dim Point As Point
       Dim PointBL As Point
 
-      Width = CShort(Rules.LayerColWidth * Rules.BlockSize)
+      Width = Rules.LayerColWidth * Rules.BlockSize
       If Height = 0 Then
          'blocks
-         Height = CShort(Rules.LayerRowHeight * Rules.BlockSize)
+         Height = Rules.LayerRowHeight * Rules.BlockSize
       Else
          'obstacles, may have different Height
-         Height = CShort(Height * Rules.BlockSize)
+         Height = Height * Rules.BlockSize
       End If
 
       Point = New Point(Col * Rules.BlockSize, Row * Rules.BlockSize) 'starting point of image
@@ -69,8 +68,8 @@ Module Painter
          ' for 2 rows.
          Case Is >= Rules.SeaLevel - Rules.ThisType.RowHeight + 1
             'part sea part sky = 2 imges
-            PaintTheImage(Rules.SeaLevel, Col, Rules.SkyZap, CShort(Row + Rules.ThisType.RowHeight - Rules.SeaLevel))
-            PaintTheImage(Row, Col, Rules.SeaZap, CShort(Rules.SeaLevel - Row))
+            PaintTheImage(Rules.SeaLevel, Col, Rules.SkyZap, Row + Rules.ThisType.RowHeight - Rules.SeaLevel)
+            PaintTheImage(Row, Col, Rules.SeaZap, Rules.SeaLevel - Row)
          Case Else   'sea, 1 image
             PaintTheImage(Row, Col, Rules.SeaZap)
       End Select
@@ -107,26 +106,26 @@ Module Painter
 
       'if not image, or image not found
       'each layer in turn
-      For i = CShort(0) To CShort(Rules.ThisType.NoOfLayers - 1)
+      For i = 0 To Rules.ThisType.NoOfLayers - 1
          ' Layer_Get loads the Layer* values read by every line below, so it must come first in
          ' each pass.
          Rules.ThisType.Layer_Get(i)              'fill object data for current layer
 
-         ColAdj = CShort(Col + Rules.LayerColOffset)   'move from Col to Col Adj for this layer
-         RowAdj = CShort(Row + Rules.LayerRowOffset)
+         ColAdj = Col + Rules.LayerColOffset   'move from Col to Col Adj for this layer
+         RowAdj = Row + Rules.LayerRowOffset
 
          PaintColor = CommonDo.Do_Num2Color(Rules.LayerColorCode)
 
          Point1 = New Point(ColAdj * Rules.BlockSize, RowAdj * Rules.BlockSize)   'starting point of image
          Point3 = Point1
-         Point2 = New Point(Point1.X + CShort(Rules.BlockSize * Rules.LayerColWidth), _
-                            Point1.Y + CShort(Rules.BlockSize * Rules.LayerRowHeight))
+         Point2 = New Point(Point1.X + Rules.BlockSize * Rules.LayerColWidth, _
+                            Point1.Y + Rules.BlockSize * Rules.LayerRowHeight)
          PointBL = PointTranslator.TranslateToBL(Point3)      'bottom left of image
          Point3 = PointTranslator.TranslateToBL(Point2)      'opposite corner of image
 
          'pixels
-         Width = CShort(Point3.X - PointBL.X)
-         Height = CShort(Point3.Y - PointBL.Y)
+         Width = Point3.X - PointBL.X
+         Height = Point3.Y - PointBL.Y
 
 #If NoImages Then
          'one pixel past block to right & top?
@@ -142,7 +141,7 @@ Module Painter
                Pointstart = PointTranslator.TranslateToBL(Point1)       'bottom left of rec
                ' The gradient runs one block plus 4 pixels past the right edge and 4 pixels above
                ' the top, so the ellipse never reaches pure white.
-               Pointfin = New Point(Pointstart.X + ((Rules.BlockSize * (Rules.LayerColWidth + 1)) + 4), Pointstart.Y - CShort(Rules.BlockSize * Rules.LayerRowHeight) - 4)
+               Pointfin = New Point(Pointstart.X + ((Rules.BlockSize * (Rules.LayerColWidth + 1)) + 4), Pointstart.Y - Rules.BlockSize * Rules.LayerRowHeight - 4)
 
                'Set the mulit-colored Drawing2D.LinearGradientBrush.
                linearGrBrush = New Drawing2D.LinearGradientBrush(Pointstart, _
@@ -169,8 +168,8 @@ Module Painter
                Exit Sub
 
             Case Draw_SolidRectangle
-               Rectangle(RowAdj, ColAdj, CShort(RowAdj + Rules.LayerRowHeight), _
-               CShort(ColAdj + Rules.LayerColWidth), PaintColor)
+               Rectangle(RowAdj, ColAdj, RowAdj + Rules.LayerRowHeight, _
+               ColAdj + Rules.LayerColWidth, PaintColor)
          End Select
 #End If
 
@@ -194,8 +193,8 @@ Module Painter
 
       PointBL = PointTranslator.TranslateToBL(Point)
       Rules.PanGame.CreateGraphics().FillRectangle(SolidBrush01, _
-                 New RectangleF(CSng(PointBL.X), CSng(PointBL.Y - Rules.BlockSize), _
-                 CSng(Rules.BlockSize), CSng(Rules.BlockSize)))
+                 New RectangleF(PointBL.X, PointBL.Y - Rules.BlockSize, _
+                 Rules.BlockSize, Rules.BlockSize))
    End Sub
    ''' <summary>
    ''' Margins are whole blocks on the same grid, so they line up with the play area.
@@ -204,13 +203,13 @@ Module Painter
       'MatrixMin & Max set in rules
       '       Inside the Form
       'Right margin
-      Rectangle(0, CShort(Rules.MatrixMaxC + 1), Rules.MatrixMaxRplus, Rules.MatrixMaxCplus, Color.NavajoWhite)
+      Rectangle(0, Rules.MatrixMaxC + 1, Rules.MatrixMaxRplus, Rules.MatrixMaxCplus, Color.NavajoWhite)
 
       'Left margin
       Rectangle(0, 0, Rules.MatrixMaxRplus, Rules.MatrixMinC, Color.NavajoWhite)
 
       'Top margin
-      Rectangle(CShort(Rules.MatrixMaxR + 1), 0, Rules.MatrixMaxRplus, Rules.MatrixMaxCplus, Color.NavajoWhite)
+      Rectangle(Rules.MatrixMaxR + 1, 0, Rules.MatrixMaxRplus, Rules.MatrixMaxCplus, Color.NavajoWhite)
 
       'Bottom margin
       Rectangle(0, 0, Rules.MatrixMinR, Rules.MatrixMaxCplus, Color.NavajoWhite)
@@ -235,13 +234,13 @@ Module Painter
       SolidBrush = New SolidBrush(ColorP)
 
       ' ColF and RowF are exclusive. ColS 2 to ColF 5 with BlockSize 10 gives 30 pixels.
-      Width = CShort((ColF - ColS) * Rules.BlockSize)
-      Height = CShort((RowF - RowS) * Rules.BlockSize)
+      Width = (ColF - ColS) * Rules.BlockSize
+      Height = (RowF - RowS) * Rules.BlockSize
 
       ' The top edge is the translated bottom minus Height, as in PaintTheImage.
       Rules.PanGame.CreateGraphics().FillRectangle(SolidBrush, _
-                 New RectangleF(CSng(PointBL.X), CSng(PointBL.Y - Height), _
-                 CSng(Width), CSng(Height)))
+                 New RectangleF(PointBL.X, PointBL.Y - Height, _
+                 Width, Height))
 
 
    End Sub

@@ -184,7 +184,7 @@ Public Class SpriteType
             Me.MaxActionVal = MaxAction
             If MaxAction = 99 Then Stop
         End If
-        Me.TypeName = TypeNames(CInt(Type))
+        Me.TypeName = TypeNames(Type)
 
         Me.MaxBombsVal = MaxBombs
     End Sub

@@ -60,7 +60,7 @@ Module TrophyStuff
     End Sub
     Public Sub GameScorePut()                       'Put the game result into the ini file for this player
         Dim Last As Short
-        Last = CType(C_INIgetSK(UserName, "Last", "0") + 1, Short)
+        Last = C_INIgetSK(UserName, "Last", "0") + 1
         C_INIputSK(UserName, Last, Format(Userscore, "00000000") & "," & UserName & "," & _
                      CStr(Level) & "," & Format(Now, "dd MMM yy"))
         C_INIputSK(UserName, "Last", CStr(Last))

@@ -103,7 +103,7 @@ Public Class UserClass
 
     Public Sub UserListGet()
         NameList = Split(C_INIgetSK("Users", "List", ""), ":")
-        NumberOfUsers = CType(NameList.Length - 1, Short)
+        NumberOfUsers = NameList.Length - 1
     End Sub
     Public Sub UserAdd(ByVal NewOne As String)
         Dim List As String
