@@ -23,12 +23,12 @@ Module Common_INI
 #End Region
 
 #Region "Get and Put"
-  Public Function C_INIgetSK(ByVal Section As String, ByVal Key As String, ByVal Default1 As String) As String
+  Public Function C_INIgetSK(ByVal Section As String, ByVal Key As String, ByVal DefaultValue As String) As String
     Dim Lines As List(Of String) = INI_Lines(INI_File)
     Dim Start As Integer = SectionStart(Lines, Section)
-    If Start < 0 Then Return Default1
+    If Start < 0 Then Return DefaultValue
     Dim Found As Integer = KeyLine(Lines, Start, SectionEnd(Lines, Start), Key)
-    If Found < 0 Then Return Default1
+    If Found < 0 Then Return DefaultValue
     Return Lines(Found).Substring(Lines(Found).IndexOf("="c) + 1)
   End Function
 
@@ -59,18 +59,18 @@ Module Common_INI
   End Sub
 
   ''' <summary>
-  ''' "put" writes Value; "get" reads it back into the caller's variable, or Default1.
+  ''' "put" writes Value; "get" reads it back into the caller's variable, or DefaultValue.
   ''' </summary>
-  Public Sub C_INIputgetSK(ByVal Action As String, ByVal Section As String, ByVal Key As String, ByRef Value As Object, ByVal Default1 As Object)
+  Public Sub C_INIputgetSK(ByVal Action As String, ByVal Section As String, ByVal Key As String, ByRef Value As Object, ByVal DefaultValue As Object)
     If Action = "put" Then
       C_INIputSK(Section, Key, CStr(Value))
     Else
-      Value = C_INIgetSK(Section, Key, CStr(Default1))
+      Value = C_INIgetSK(Section, Key, CStr(DefaultValue))
     End If
   End Sub
 
-  Public Sub C_INIputgetK(ByVal Action As String, ByVal Key As String, ByRef Value As Object, ByVal Default1 As Object)
-    C_INIputgetSK(Action, INI_Sect, Key, Value, Default1)
+  Public Sub C_INIputgetK(ByVal Action As String, ByVal Key As String, ByRef Value As Object, ByVal DefaultValue As Object)
+    C_INIputgetSK(Action, INI_Sect, Key, Value, DefaultValue)
   End Sub
 #End Region
 
