@@ -169,7 +169,6 @@ Module DebugStuff
         Dim R As Short
         Dim C As Short
         Dim Store As String
-        Dim Sprite As Short
         Dim Has As Boolean
         Dim T As String
         Dim S As Short

@@ -1,5 +1,4 @@
 Imports Submarine.Common
-Imports Submarine.Common.User
 Imports Submarine.Common_INI
 Imports Submarine.MyCommon
 
