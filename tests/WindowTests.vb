@@ -1,7 +1,7 @@
 Imports Submarine
 
-''' <summary>One test a job of shared/JOBS.md, run through the game's own window.</summary>
-Public Class JobTests
+''' <summary>What a player does, one test each, run through the game's own window.</summary>
+Public Class WindowTests
 
   <Fact>
   Public Sub Start_RestoresTheWindowAndLastPlayerAndShowsTheMenu()
