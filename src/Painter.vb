@@ -152,18 +152,18 @@ Module Painter
 
 
             Case Draw_SolidBlob      '3 Ellipse solid
-               Dim SolidBrush05 As SolidBrush
+               Dim Brush As SolidBrush
 
-               SolidBrush05 = New SolidBrush(PaintColor)
-               Rules.PanGame.CreateGraphics().FillEllipse(SolidBrush05, New Rectangle(PointBL, New Size(Width, Height)))
+               Brush = New SolidBrush(PaintColor)
+               Rules.PanGame.CreateGraphics().FillEllipse(Brush, New Rectangle(PointBL, New Size(Width, Height)))
 
             Case Draw_SmallSolidBlob      'Ellipse smaller
-               Dim SolidBrush02 As SolidBrush
-               SolidBrush02 = New SolidBrush(PaintColor)
+               Dim Brush As SolidBrush
+               Brush = New SolidBrush(PaintColor)
 
                ' 70% of the cell, anchored at the same corner. A 20 by 20 cell gives 14 by 14.
                EllipseSize = New Size(CInt(Width * 0.7), CInt(Height * 0.7))
-               Rules.PanGame.CreateGraphics().FillEllipse(SolidBrush02, New Rectangle(PointBL, EllipseSize))
+               Rules.PanGame.CreateGraphics().FillEllipse(Brush, New Rectangle(PointBL, EllipseSize))
                ' This leaves the whole sub, so layers after a code 2 layer are not drawn.
                Exit Sub
 
@@ -183,16 +183,16 @@ Module Painter
 
       Dim Point As Point
       Dim PointBL As Point
-      Dim SolidBrush01 As SolidBrush
+      Dim Brush As SolidBrush
 
       ' Sky colour at or above sea level, sea colour below it, one block in size.
       Point = New Point(Col * Rules.BlockSize, Row * Rules.BlockSize)
-      SolidBrush01 = New SolidBrush(Rules.SeaColor)
+      Brush = New SolidBrush(Rules.SeaColor)
 
-      If Row >= Rules.SeaLevel Then SolidBrush01.Color = Rules.SkyColor
+      If Row >= Rules.SeaLevel Then Brush.Color = Rules.SkyColor
 
       PointBL = PointTranslator.TranslateToBL(Point)
-      Rules.PanGame.CreateGraphics().FillRectangle(SolidBrush01, _
+      Rules.PanGame.CreateGraphics().FillRectangle(Brush, _
                  New RectangleF(PointBL.X, PointBL.Y - Rules.BlockSize, _
                  Rules.BlockSize, Rules.BlockSize))
    End Sub

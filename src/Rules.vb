@@ -335,7 +335,7 @@ Module Rules
         Types(SpriteType) = New SpriteType(SpriteType, ColorCode, NonLayerParams(1), NonLayerParams(0), NonLayerParams(2), 99, 0)
 
         Dim LayersParams() As String = Split(LayersInfo, " ")
-        Dim Right As Short
+        Dim Edge As Short
         ' Six numbers per layer, in K_PicD to K_PicCO order: draw code, colour, width, height, row
         ' offset, column offset. "/" rounds, so a count that is not a multiple of six can round up
         ' and index past the end of LayersParams.
@@ -353,14 +353,14 @@ Module Rules
         ColAdjMax = 0
         For Layer As Short = 0 To LayersMax - 1
             Types(SpriteType).Layer_Get(Layer)
-            ' Right is reused here for the bottom edge and below for the right edge.
-            Right = LayerRowOffset + LayerRowHeight
-            If Right > RowAdjMax Then
-                RowAdjMax = Right
+            ' Edge is the bottom edge here and the right edge below.
+            Edge = LayerRowOffset + LayerRowHeight
+            If Edge > RowAdjMax Then
+                RowAdjMax = Edge
             End If
-            Right = LayerColOffset + LayerColWidth
-            If Right > ColAdjMax Then
-                ColAdjMax = Right
+            Edge = LayerColOffset + LayerColWidth
+            If Edge > ColAdjMax Then
+                ColAdjMax = Edge
             End If
         Next Layer
         Types(SpriteType).LayersMisc_Put(LayersMax, ColAdjMax, RowAdjMax)

@@ -163,8 +163,8 @@ Public Class UserClass
         Get
             Return Me.AdminModeV
         End Get
-        Set(ByVal Set1 As Boolean)
-            Me.AdminModeV = Set1
+        Set(ByVal value As Boolean)
+            Me.AdminModeV = value
         End Set
     End Property
 
