@@ -51,12 +51,9 @@ Module MyCommon
    Public Sub Com_SoundAlways(ByVal Wav As String)
       'This sound cannot be switched off
 
-      Dim StreamRes As System.IO.Stream
-
       Select Case Wav
          Case K_SoundExplode
-            StreamRes = My.Resources.EXPLODE
-            My.Computer.Audio.Play(StreamRes, AudioPlayMode.Background)
+            My.Computer.Audio.Play(My.Resources.EXPLODE, AudioPlayMode.Background)
       End Select
 
    End Sub
@@ -64,7 +61,6 @@ Module MyCommon
    Public Sub Com_Sound(ByVal Wav As String)
       'sounds according to parameter
 
-      Dim StreamRes As System.IO.Stream
       ' Every sound but the explosion is skipped while sound is switched off; only Com_SoundAlways
       ' plays regardless.
       If Not Common.SoundFlag Then Exit Sub
@@ -73,33 +69,24 @@ Module MyCommon
       ' playing. A name with no Case plays nothing.
       Select Case Wav
          Case K_SoundExplode
-            StreamRes = My.Resources.implosion
-            My.Computer.Audio.Play(StreamRes, AudioPlayMode.Background)
+            My.Computer.Audio.Play(My.Resources.implosion, AudioPlayMode.Background)
          Case K_SoundBombsdrop
-            StreamRes = My.Resources.Plunge
-            My.Computer.Audio.Play(StreamRes, AudioPlayMode.Background)
+            My.Computer.Audio.Play(My.Resources.Plunge, AudioPlayMode.Background)
          Case K_Soundshoot
-            StreamRes = My.Resources.firesoft
-            My.Computer.Audio.Play(StreamRes, AudioPlayMode.Background)
+            My.Computer.Audio.Play(My.Resources.firesoft, AudioPlayMode.Background)
          Case K_SoundLives
-            StreamRes = My.Resources.TestSnd
-            My.Computer.Audio.Play(StreamRes, AudioPlayMode.Background)
+            My.Computer.Audio.Play(My.Resources.TestSnd, AudioPlayMode.Background)
          Case K_SoundNoTorp
-            StreamRes = My.Resources.splat8
-            My.Computer.Audio.Play(StreamRes, AudioPlayMode.Background)
+            My.Computer.Audio.Play(My.Resources.splat8, AudioPlayMode.Background)
          Case K_SoundAirLow
-            StreamRes = My.Resources.awooga
-            My.Computer.Audio.Play(StreamRes, AudioPlayMode.Background)
+            My.Computer.Audio.Play(My.Resources.awooga, AudioPlayMode.Background)
          Case K_SoundFog
-            StreamRes = My.Resources.Fog
-            My.Computer.Audio.Play(StreamRes, AudioPlayMode.Background)
+            My.Computer.Audio.Play(My.Resources.Fog, AudioPlayMode.Background)
          Case K_SoundTrumpet
-            StreamRes = My.Resources.Fanfare
-            My.Computer.Audio.Play(StreamRes, AudioPlayMode.Background)
+            My.Computer.Audio.Play(My.Resources.Fanfare, AudioPlayMode.Background)
          ' Bubbles loop until the next Play or a Stop, so any later effect ends them.
          Case K_SoundBubble
-            StreamRes = My.Resources.Bubbles
-            My.Computer.Audio.Play(StreamRes, AudioPlayMode.BackgroundLoop)
+            My.Computer.Audio.Play(My.Resources.Bubbles, AudioPlayMode.BackgroundLoop)
       End Select
    End Sub
 
