@@ -14,7 +14,6 @@ Public Class Frm_Crash
         C_Create_Folder(CrashFolder)
 
         DebugINI = CrashFolder & "##debug.ini"     'sets name of debug file so messages accumulate
-        Me.Text = MsgBoxTitle & " Crashed"
         Pan_Done.Visible = False
         ' From here on a failing step is skipped, so the form still reaches the Exit panel.
         On Error Resume Next
