@@ -320,7 +320,7 @@ Module Rules
         Types(Type).LayersMisc_Put(2, Width, Height)
     End Sub
 
-    Private Sub Paint(ByVal SpriteType As Short, ByVal NonLayerInfo As String, ByVal LayersInfo As String)
+    Private Sub Paint(ByVal Type As Short, ByVal NonLayerInfo As String, ByVal LayersInfo As String)
         'Broken down Sub image in LayerInfo string, 
         'ultimately placed on top of already full size Sub at every level  
         'colors being read in are relative colors Note Black should be 0
@@ -332,7 +332,7 @@ Module Rules
         ' MaxRow, each converted implicitly to Short.
         Dim ColorCode As Short = NonLayerParams(3) '0=Black, 1=qeAccurateBalckHoleColorCode, 2=ForeColorCode, 3=BacKColorCode
 
-        Types(SpriteType) = New SpriteType(SpriteType, ColorCode, NonLayerParams(1), NonLayerParams(0), NonLayerParams(2), 99, 0)
+        Types(Type) = New SpriteType(Type, ColorCode, NonLayerParams(1), NonLayerParams(0), NonLayerParams(2), 99, 0)
 
         Dim LayersParams() As String = Split(LayersInfo, " ")
         Dim Edge As Short
@@ -344,7 +344,7 @@ Module Rules
         'Fill Types().Layers() with info 
         For Layer As Short = 0 To LayersMax - 1
             For Item As Short = 0 To 5
-                Types(SpriteType).LayerItem_Put(Layer, Item, Val(LayersParams(Layer * 6 + Item)))
+                Types(Type).LayerItem_Put(Layer, Item, Val(LayersParams(Layer * 6 + Item)))
             Next Item
         Next Layer
 
@@ -352,7 +352,7 @@ Module Rules
         RowAdjMax = 0
         ColAdjMax = 0
         For Layer As Short = 0 To LayersMax - 1
-            Types(SpriteType).Layer_Get(Layer)
+            Types(Type).Layer_Get(Layer)
             ' Edge is the bottom edge here and the right edge below.
             Edge = LayerRowOffset + LayerRowHeight
             If Edge > RowAdjMax Then
@@ -363,7 +363,7 @@ Module Rules
                 ColAdjMax = Edge
             End If
         Next Layer
-        Types(SpriteType).LayersMisc_Put(LayersMax, ColAdjMax, RowAdjMax)
+        Types(Type).LayersMisc_Put(LayersMax, ColAdjMax, RowAdjMax)
     End Sub
     Private Sub HitRules_Set(ByVal G1 As Short, ByVal G2 As Short, ByVal R1 As Short, ByVal R2 As Short)
         ' The 99 offset makes every set cell nonzero, so HitRulesCheck can tell an unset pair from
